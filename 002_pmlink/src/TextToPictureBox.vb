@@ -39,6 +39,19 @@ Public Class TextToPictureBox
         StringFormat.Alignment = Drawing.StringAlignment.Center
         StringFormat.LineAlignment = Drawing.StringAlignment.Far
     End Sub
+    Public Sub New(ByVal pb As GdViewer, ByVal backColour As Color, ByVal maxFsize As Single, ByVal rtb As ExtendedRichTextBox.RichTextBoxPrintCtrl, ByVal fontFam As FontFamily, ByVal chordLines As Collection, ByVal fontStyle As FontStyle)
+        Me.New()
+        PictureBox = pb
+        bgColor = backColour
+        MaxSize = maxFsize
+        rtfbox = rtb
+        ffam = fontFam
+        chlines = chordLines
+        fstyle = fontStyle
+        pbwidth = pb.Width - 2 * X
+        pbheight = pb.Height - 2 * Y
+        calcfsize()
+    End Sub
     ''' <summary>
     ''' Shrinks MaxSize until every page fits. It ends at the smallest size any page needed, so all
     ''' pages share one font size.

@@ -331,7 +331,7 @@ Public Class dbConClass
                             ' AllDialogs shows the standard Windows copy progress and error
                             ' dialogs. Errors from the backup are swallowed, so the schema change
                             ' below still runs without a backup.
-                            My.Computer.FileSystem.CopyFile(pcurPath & "\PM5jubaldb.vdb5", mybackup & "\PM5jubaldb.vdb5", FileIO.UIOption.AllDialogs)
+                            FileIO.FileSystem.CopyFile(pcurPath & "\PM5jubaldb.vdb5", mybackup & "\PM5jubaldb.vdb5", FileIO.UIOption.AllDialogs)
                         Catch ex As Exception
 
                         End Try

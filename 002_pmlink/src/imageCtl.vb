@@ -3,6 +3,11 @@
 ''' loaded.
 ''' </summary>
 Public Class imagectl
+    Public Enum FType
+        chordsdisplay = 0
+        musicdisplay = 1
+        bothdisplay = 2
+    End Enum
     Dim p_CurrentImage As Integer = 0
     Dim oGdPictureImaging As New GdPicture11.GdPictureImaging
     Dim oGdPicturePDF As New GdPicture11.GdPicturePDF
