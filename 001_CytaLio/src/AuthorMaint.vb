@@ -10,7 +10,7 @@ Public Class AuthorMaint
 
             ' Constraints are switched off at load and on closing, and only enforced while saving.
             VeldaRaDataSet.EnforceConstraints = True   ' turn constraint checking back on
-            Me.Validate()
+            Me.ValidateChildren()   ' pushes every bound box to its row; Validate alone does nothing under Mono
             setEditButtons(False)
 
             Try
@@ -124,6 +124,13 @@ Public Class AuthorMaint
         mbAdd = True
     End Sub
 
+    Private Sub AuthorBindingSource_ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs) Handles AuthorBindingSource.ListChanged
+        ' Mono's AddNew leaves the position on the previous row: move to the new row as .NET does.
+        If e.ListChangedType = System.ComponentModel.ListChangedType.ItemAdded AndAlso e.NewIndex >= 0 AndAlso e.NewIndex < AuthorBindingSource.Count Then
+            If CType(AuthorBindingSource(e.NewIndex), DataRowView).IsNew Then AuthorBindingSource.Position = e.NewIndex
+        End If
+    End Sub
+
     ''' <summary>
     ''' Any key release marks the record as changed, including navigation keys.
     ''' </summary>
@@ -145,8 +152,12 @@ Public Class AuthorMaint
 
     Private Sub AllAuthorsBindingSource_PositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AuthorBindingSource.PositionChanged
         ' Capture the name as loaded for the new current row. SaveChanges compares against it to
-        ' detect a rename.
-        strOrigAuthor = tbForename.Text & " " & tbSurname.Text
+        ' detect a rename. Read from the row: under Mono the boxes still show the previous row here,
+        ' and while the list fills there may be no current row yet.
+        Try
+            strOrigAuthor = AuthorBindingSource.Current("Forename") & " " & AuthorBindingSource.Current("Surname")
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub AuthorMaint_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown

@@ -1,6 +1,8 @@
 Public Class HourGlass
     Implements IDisposable
 
+    Private Declare Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByVal lParam As Integer) As IntPtr
+
     Public Sub New()
         Enabled = True ' constructor sets On condition 
     End Sub

@@ -33,6 +33,7 @@ Public Class UserRegistration
         End If
 
         pRegistered = CBool(My.Computer.Registry.GetValue(userAppSetting, "IsRegistered", "False"))
+        pTokenKey = CStr(My.Computer.Registry.GetValue(userAppSetting, "TokenKey", "0"))
 
     End Sub
 

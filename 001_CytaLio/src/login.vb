@@ -7,7 +7,7 @@ Partial Public Class login
         Return mbValid
     End Function
 
-    Public Sub click_OK()
+    Public Sub click_OK() Handles OK.Click
         Me.Cursor = Cursors.WaitCursor
         lblTest.Text = LanguageStrings.getLangMessage("Please wait ...")
         System.Windows.Forms.Application.DoEvents()
@@ -49,7 +49,7 @@ Partial Public Class login
     End Sub
 
 
-    Private Sub Cancel_Click()
+    Private Sub Cancel_Click() Handles Cancel.Click
 
         mbValid = False
 
