@@ -88,5 +88,325 @@ Public Module GlobalVar
     End Function
 
 #Region "Songs"
+    ''' <summary>The playlist being made or played; Nothing until one is started.</summary>
+    Public curPlaylist As Playlist
+    ''' <summary>The font chord sheets are drawn in: fixed width, so chords stay above their words.</summary>
+    Public ff As FontFamily = FontFamily.GenericMonospace
+    Public Const strPageBreak As String = "<Page Break>"
+
+    Private Function fieldText(ByVal row As DataRow, ByVal strCol As String) As String
+        If Not row.Table.Columns.Contains(strCol) OrElse IsDBNull(row(strCol)) Then Return ""
+        Return row(strCol).ToString
+    End Function
+
+    Private Function fieldInt(ByVal row As DataRow, ByVal strCol As String) As Integer
+        Dim strValue As String = fieldText(row, strCol)
+        If strValue = "" Then Return 0
+        If strValue = "True" Then Return 1
+        If strValue = "False" Then Return 0
+        Return CInt(Val(strValue))
+    End Function
+
+    ''' <summary>Puts a chord sheet into rtb: RTF as it is, plain text as text.</summary>
+    Public Sub loadSheet(ByVal rtb As RichTextBox, ByVal strSheet As String)
+        If strSheet Is Nothing Then strSheet = ""
+        If strSheet.TrimStart.StartsWith("{\rtf") Then
+            rtb.Rtf = strSheet
+            pmlink.ExtendedRichTextBox.RichTextBoxPrintCtrl.dropExtraLine(rtb, strSheet)
+        Else
+            rtb.Text = strSheet
+        End If
+    End Sub
+
+    ''' <summary>Pages of a chord sheet: one more than its page breaks.</summary>
+    Public Function countPages(ByVal strText As String) As Integer
+        Dim intPages As Integer = 1
+        Dim intPos As Integer = InStr(1, strText, strPageBreak, CompareMethod.Text)
+        Do While intPos > 0
+            intPages += 1
+            intPos = InStr(intPos + strPageBreak.Length, strText, strPageBreak, CompareMethod.Text)
+        Loop
+        Return intPages
+    End Function
+
+    ''' <summary>
+    ''' Fills thisSong from its Songs row: details, chord sheet (kept as RTF), pages, key, capo key
+    ''' and display settings. A song without a key takes the first chord of its sheet as its key.
+    ''' </summary>
+    Public Sub setThisSong(ByVal thisSong As Song, ByVal intSongID As Integer)
+        Dim dt As New DataTable
+        Using con As New VistaDBConnection(dbConnections.curConString)
+            con.Open()
+            Dim cmd As VistaDBCommand = con.CreateCommand
+            cmd.CommandText = "Select * from Songs where SongID = @SongID"
+            cmd.Parameters.AddWithValue("@SongID", intSongID)
+            Using rdr As IDataReader = cmd.ExecuteReader
+                dt.Load(rdr)
+            End Using
+            con.Close()
+        End Using
+        If dt.Rows.Count = 0 Then Throw New ArgumentException(LanguageStrings.getLangMessage("Song not found"))
+        Dim row As DataRow = dt.Rows(0)
+        Dim rtb As New RichTextBox
+        With thisSong
+            .SongID = intSongID
+            .songGUID = fieldText(row, "songGUID")
+            .DefaultTitle = fieldText(row, "DefaultTitle")
+            If .CurrentTitle = "" Then .CurrentTitle = .DefaultTitle
+            .Author = fieldText(row, "Author")
+            .CopyInfo = fieldText(row, "CopyrightInfo")
+            .CCLINumber = fieldText(row, "CCLINumber")
+            .Notes = fieldText(row, "Notes")
+            .AudioPath = fieldText(row, "AudioPath")
+            .Tempo = fieldInt(row, "Tempo")
+            .FirstLine = fieldText(row, "FirstLine")
+            loadSheet(rtb, fieldText(row, "SongFile"))
+            .SongFile = rtb.Rtf
+            .Pages = countPages(rtb.Text)
+            .LyricsFile = fieldText(row, "LyricsFile")
+            .Lyrics = If(.LyricsFile <> "", .LyricsFile, fieldText(row, "LyricsText"))
+            .DisplayFsize = fieldInt(row, "FSize")
+            .DefaultDisplay = fieldInt(row, "DefaultDisplay")
+            .curDisplay = .DefaultDisplay
+            .ppsChords = Math.Max(1, fieldInt(row, "ppsChords"))
+            .ppsMusic = Math.Max(1, fieldInt(row, "ppsMusic"))
+            .ppsBoth = Math.Max(1, fieldInt(row, "ppsBoth"))
+            .sLanguage = fieldInt(row, "Language")
+
+            Dim strKey As String = fieldText(row, "SongKey").Trim
+            If strKey = "" Then strKey = firstChordKey(rtb, .sLanguage)
+            If strKey <> "" And fieldInt(row, "Minor") = 1 And Not MusicKey.isMinor(strKey) Then strKey &= "m"
+            .SongKey = New MusicKey
+            .SongKey.keyEuro = .sLanguage
+            .SongKey.CurrentKey = strKey
+            .SongKey.TransposeKey = strKey
+            .SongKey.setKeyCol(strKey)
+            Dim strCapo As String = fieldText(row, "CapoKey").Trim
+            .CapoKey = New MusicKey
+            .CapoKey.keyEuro = .sLanguage
+            .CapoKey.CurrentKey = strKey
+            .CapoKey.TransposeKey = If(strCapo = "", strKey, strCapo)
+            .CapoKey.setKeyCol(.CapoKey.TransposeKey)
+            .CapoKey.getTransVal()
+            .DisplayCapoChords = fieldInt(row, "DisplayCapo") = 1 And strCapo <> ""
+            .CapoDisplayText = Nothing
+            .ChordLines = Nothing
+            .PMParts = Nothing
+        End With
+        rtb.Dispose()
+    End Sub
+
+    ' The key of the first chord of the sheet ("Em7" gives "Em"), or "".
+    Private Function firstChordKey(ByVal rtb As RichTextBox, ByVal intLang As Integer) As String
+        For Each strLine As String In rtb.Lines
+            If MusicKey.isChordLine(strLine, intLang) Then
+                For Each strWord As String In strLine.Split(New Char() {" "c, ChrW(9)}, StringSplitOptions.RemoveEmptyEntries)
+                    If MusicKey.isChord(strWord, intLang) Then
+                        Dim intLen As Integer
+                        Dim intStart As Integer = strWord.Length - strWord.TrimStart("("c, "["c, "{"c).Length
+                        Dim intNote As Integer = MusicKey.readNote(strWord, intStart, intLang, intLen)
+                        Dim keyC As New MusicKey
+                        keyC.setKeyCol("C")
+                        Dim strKey As String = keyC.noteName(intNote)
+                        Dim strRest As String = strWord.Substring(intStart + intLen)
+                        If strRest.StartsWith("m") And Not strRest.StartsWith("maj") Then strKey &= "m"
+                        Return keyC.chgFlat(strKey)
+                    End If
+                Next
+            End If
+        Next
+        Return ""
+    End Function
+
+    ' Line numbers (from 0) of the chord lines of rtb.
+    Private Function chordLineNumbers(ByVal rtb As RichTextBox, ByVal intLang As Integer) As Collection
+        Dim colLines As New Collection
+        Dim strLines() As String = rtb.Lines
+        For intLine As Integer = 0 To strLines.Length - 1
+            If MusicKey.isChordLine(strLines(intLine), intLang) Then colLines.Add(intLine)
+        Next
+        Return colLines
+    End Function
+
+    ''' <summary>Sets thisSong.ChordLines to the line numbers of the chord lines in rtb.</summary>
+    Public Sub getChordLines(ByVal rtb As RichTextBox, ByVal thisSong As Song)
+        thisSong.ChordLines = chordLineNumbers(rtb, thisSong.sLanguage)
+    End Sub
+
+    ''' <summary>
+    ''' Colours the sheet in rtb: chord lines in the user's chord colour, the rest in the text colour,
+    ''' on the user's background. Sets thisSong.ChordLines.
+    ''' </summary>
+    Public Sub setColour(ByVal rtb As RichTextBox, ByVal thisSong As Song)
+        With CurrentUser.userRTFColour
+            rtb.BackColor = .BackColour
+            rtb.SelectAll()
+            rtb.SelectionColor = .Textcol
+            getChordLines(rtb, thisSong)
+            Dim strLines() As String = rtb.Lines
+            For Each intLine As Integer In thisSong.ChordLines
+                rtb.Select(rtb.GetFirstCharIndexFromLine(intLine), strLines(intLine).Length)
+                rtb.SelectionColor = .ChordCol
+            Next
+            rtb.Select(0, 0)
+        End With
+    End Sub
+
+    ''' <summary>The line of song details that ends a shown sheet ("" when there is none).</summary>
+    Public Function songInfoLine(ByVal thisSong As Song) As String
+        If thisSong.CCLINumber.Trim = "" Then Return ""
+        Return "CCLI Song # " & thisSong.CCLINumber.Trim
+    End Function
+
+    ''' <summary>Adds the song's details (its CCLI number) below the last line of the sheet in rtb.</summary>
+    Public Sub AddInfotoDisplay(ByVal rtb As RichTextBox, ByVal thisSong As Song)
+        Dim strInfo As String = songInfoLine(thisSong)
+        If strInfo = "" OrElse rtb.Text.TrimEnd.EndsWith(strInfo) Then Exit Sub
+        rtb.Select(rtb.TextLength, 0)
+        rtb.SelectionColor = CurrentUser.userRTFColour.Textcol
+        rtb.SelectedText = vbLf & vbLf & strInfo
+        rtb.Select(0, 0)
+    End Sub
+
+    ''' <summary>
+    ''' The words of the sheet in rtb: every line but chord lines, page breaks and the details
+    ''' line, without blank lines at the start and end.
+    ''' </summary>
+    Public Function ExtractLyrics(ByVal rtb As RichTextBox, ByVal thisSong As Song) As String
+        Dim strInfo As String = songInfoLine(thisSong)
+        Dim lstLines As New List(Of String)
+        For Each strLine As String In rtb.Lines
+            If MusicKey.isChordLine(strLine, thisSong.sLanguage) Then Continue For
+            If String.Compare(strLine.Trim, strPageBreak, True) = 0 Then Continue For
+            If strInfo <> "" And strLine.Trim = strInfo Then Continue For
+            lstLines.Add(strLine.TrimEnd)
+        Next
+        Return String.Join(vbLf, lstLines).Trim(ChrW(10), ChrW(13))
+    End Function
+
+    ''' <summary>
+    ''' A chord line with each chord (and slash bass note) moved by thisKey.TransValue and spelled
+    ''' with the sharps or flats of thisKey.TransposeKey, in the chord names intLanguage asks
+    ''' (MusicKey.keyEuro). Spaces between chords are kept.
+    ''' </summary>
+    Public Function TransposedChordLine(ByVal strLine As String, ByVal thisKey As MusicKey, ByVal intLanguage As Integer) As String
+        thisKey.keyEuro = intLanguage
+        thisKey.setKeyCol(thisKey.TransposeKey)
+        Dim sb As New System.Text.StringBuilder
+        Dim intPos As Integer = 0
+        Do While intPos < strLine.Length
+            Dim intEnd As Integer = intPos
+            Dim bSpace As Boolean = Char.IsWhiteSpace(strLine(intPos))
+            Do While intEnd < strLine.Length AndAlso Char.IsWhiteSpace(strLine(intEnd)) = bSpace
+                intEnd += 1
+            Loop
+            Dim strPart As String = strLine.Substring(intPos, intEnd - intPos)
+            sb.Append(If(bSpace, strPart, thisKey.transposeChord(strPart, thisKey.TransValue, intLanguage)))
+            intPos = intEnd
+        Loop
+        Return sb.ToString
+    End Function
+
+    ''' <summary>Moves every chord line of the sheet in rtb as TransposedChordLine does.</summary>
+    Public Sub transposeSheet(ByVal rtb As RichTextBox, ByVal thisSong As Song, ByVal thisKey As MusicKey)
+        Dim strLines() As String = rtb.Lines
+        For Each intLine As Integer In chordLineNumbers(rtb, thisSong.sLanguage)
+            rtb.Select(rtb.GetFirstCharIndexFromLine(intLine), strLines(intLine).Length)
+            rtb.SelectedText = TransposedChordLine(strLines(intLine), thisKey, thisSong.sLanguage)
+        Next
+        rtb.Select(0, 0)
+    End Sub
+
+    ''' <summary>
+    ''' Turns the chord lines of the sheet in rtb into the chord shapes of thisKey.TransposeKey
+    ''' played with a capo in thisKey.CurrentKey (A with G shapes: every chord down 2).
+    ''' </summary>
+    Public Sub CreateCapoChords(ByVal rtb As RichTextBox, ByVal thisSong As Song, ByVal thisKey As MusicKey)
+        thisKey.getTransVal()
+        transposeSheet(rtb, thisSong, thisKey)
+    End Sub
+
+    ''' <summary>
+    ''' Builds thisSong.DisplayText from its chord sheet, in the key it is shown in (SongKey), coloured
+    ''' and with its details, and its lyrics when it has no lyrics of its own; rtb is a work box.
+    ''' </summary>
+    Public Sub setDisplayText(ByVal thisSong As Song, ByVal rtb As RichTextBox)
+        loadSheet(rtb, thisSong.SongFile)
+        If thisSong.SongKey.TransValue <> 0 Then transposeSheet(rtb, thisSong, thisSong.SongKey)
+        setColour(rtb, thisSong)
+        AddInfotoDisplay(rtb, thisSong)
+        thisSong.DisplayText = rtb.Rtf
+        If thisSong.LyricsFile = "" Then thisSong.Lyrics = If(rtb.Text <> "", ExtractLyrics(rtb, thisSong), "")
+        thisSong.CapoDisplayText = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' Reads the song's parts and their music pages from songImages (thisSong.PMParts, keyed by
+    ''' CStr(PartID)) and sets thisSong.PartID to the part to show: the user's part for this song,
+    ''' else the user's default part, else Default (0).
+    ''' </summary>
+    Public Sub checkSongParts(ByVal thisSong As Song)
+        Dim colParts As New Collection
+        Dim dt As New DataTable
+        Using con As New VistaDBConnection(dbConnections.curConString)
+            con.Open()
+            Dim cmd As VistaDBCommand = con.CreateCommand
+            cmd.CommandText = "Select * from songImages where SongID = @SongID order by PartID, Posn"
+            cmd.Parameters.AddWithValue("@SongID", thisSong.SongID)
+            Using rdr As IDataReader = cmd.ExecuteReader
+                dt.Load(rdr)
+            End Using
+            con.Close()
+        End Using
+        For Each row As DataRow In dt.Rows
+            Dim intPart As Integer = fieldInt(row, "PartID")
+            If Not colParts.Contains(CStr(intPart)) Then
+                Dim newPart As New pmlink.PMPart
+                newPart.PartID = intPart
+                ' A part added since the parts were listed is read again.
+                If Not dbConnections.PartsCol.Contains(CStr(intPart)) Then dbConnections.resetPartsCol()
+                If dbConnections.PartsCol.Contains(CStr(intPart)) Then
+                    newPart.PMPartName = CType(dbConnections.PartsCol(CStr(intPart)), pmlink.PMPart).PMPartName
+                Else
+                    newPart.PMPartName = If(intPart = 0, "Default", CStr(intPart))
+                End If
+                colParts.Add(newPart, CStr(intPart))
+            End If
+            Dim thisPart As pmlink.PMPart = CType(colParts(CStr(intPart)), pmlink.PMPart)
+            Dim newPage As New pmlink.MusicPage
+            With newPage
+                .PartId = intPart
+                .thisImagePath = fieldText(row, "ImgPath")
+                .PageNoImg = fieldInt(row, "Posn")
+                .PageNoPart = thisPart.Count + 1
+                .PageNoAnnot = thisPart.Count + 1
+                .pageAnnotPath = fieldText(row, "imgAnnot")
+                .pageJumpMark = fieldText(row, "JumpMark")
+                .JumpMarkType = fieldInt(row, "JumpMarkType")
+                .pageMusicKey = fieldText(row, "musicKey")
+            End With
+            thisPart.Add(newPage)
+        Next
+        thisSong.PMParts = colParts
+
+        Dim intPartID As Integer = dbConnections.getUserSongPart(thisSong.SongID, dbConnections.userID)
+        If Not colParts.Contains(CStr(intPartID)) Then intPartID = dbConnections.userPartID
+        If Not colParts.Contains(CStr(intPartID)) Then intPartID = 0
+        thisSong.PartID = intPartID
+    End Sub
+
+    ''' <summary>
+    ''' The music pages of part intPartID of the song; the Default part (or the first) when the song
+    ''' has no such part, and no pages when it has none.
+    ''' </summary>
+    Public Function getSongPart(ByVal thisSong As Song, ByVal intPartID As Integer) As pmlink.PMPart
+        If thisSong.PMParts Is Nothing Then checkSongParts(thisSong)
+        With thisSong.PMParts
+            If .Contains(CStr(intPartID)) Then Return CType(.Item(CStr(intPartID)), pmlink.PMPart)
+            If .Contains("0") Then Return CType(.Item("0"), pmlink.PMPart)
+            If .Count > 0 Then Return CType(.Item(1), pmlink.PMPart)
+        End With
+        Return New pmlink.PMPart
+    End Function
 #End Region
 End Module

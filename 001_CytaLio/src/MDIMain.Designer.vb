@@ -21,6 +21,7 @@ Partial Class MDIMain
         Me.mnuLogin = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuRegister = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuAuthors = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSongs = New System.Windows.Forms.ToolStripMenuItem()
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.lblUser = New System.Windows.Forms.ToolStripStatusLabel()
         Me.MenuStrip1.SuspendLayout()
@@ -29,7 +30,7 @@ Partial Class MDIMain
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuLogin, Me.mnuRegister, Me.mnuAuthors})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSongs, Me.mnuLogin, Me.mnuRegister, Me.mnuAuthors})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1024, 24)
@@ -49,6 +50,11 @@ Partial Class MDIMain
         '
         Me.mnuAuthors.Name = "mnuAuthors"
         Me.mnuAuthors.Text = "&Authors"
+        '
+        'mnuSongs
+        '
+        Me.mnuSongs.Name = "mnuSongs"
+        Me.mnuSongs.Text = "&Songs"
         '
         'StatusStrip1
         '
@@ -82,6 +88,7 @@ Partial Class MDIMain
     Friend WithEvents mnuLogin As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuRegister As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuAuthors As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSongs As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents lblUser As System.Windows.Forms.ToolStripStatusLabel
 End Class

@@ -10,6 +10,7 @@ Public Class MDIMain
     Private Sub MDIMain_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Try
             OpenLibrary()
+            showSongs()
         Catch ex As Exception
             ShowWarningMessagbox(LanguageStrings.getLangMessage("The library database could not be opened:") & vbNewLine & ex.Message, LanguageStrings.getLangMessage("Error"), "OK", "")
         End Try
@@ -70,6 +71,17 @@ Public Class MDIMain
         Using frm As New EssentialsActivation
             frm.ShowDialog(Me)
         End Using
+    End Sub
+
+    ''' <summary>Shows the song list, the default instance SelectSong, in this window.</summary>
+    Private Sub showSongs()
+        SelectSong.MdiParent = Me
+        SelectSong.Show()
+        SelectSong.Activate()
+    End Sub
+
+    Private Sub mnuSongs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSongs.Click
+        showSongs()
     End Sub
 
     Private Sub mnuAuthors_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAuthors.Click

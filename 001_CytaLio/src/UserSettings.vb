@@ -88,4 +88,27 @@ Public Class UserSettings
         My.Computer.Registry.SetValue(userAppSetting, "UserGuid", pUserGuid)
     End Sub
 
+#Region "Song display"
+    Private pRTFColour As pmlink.rtfColour
+
+    ''' <summary>
+    ''' The chord-sheet colours: background, words and chords (settings BackColour, TextColour and
+    ''' ChordColour as ARGB numbers; white, black and blue when not set).
+    ''' </summary>
+    Public Property userRTFColour As pmlink.rtfColour
+        Get
+            If pRTFColour Is Nothing Then
+                pRTFColour = New pmlink.rtfColour
+                pRTFColour.BackColour = Color.FromArgb(CInt(getSetting("BackColour", CStr(Color.White.ToArgb))))
+                pRTFColour.Textcol = Color.FromArgb(CInt(getSetting("TextColour", CStr(Color.Black.ToArgb))))
+                pRTFColour.ChordCol = Color.FromArgb(CInt(getSetting("ChordColour", CStr(Color.Blue.ToArgb))))
+            End If
+            Return pRTFColour
+        End Get
+        Set(value As pmlink.rtfColour)
+            pRTFColour = value
+        End Set
+    End Property
+#End Region
+
 End Class

@@ -1,0 +1,59 @@
+Imports CytaLio
+
+Public Class SongListTests
+    Inherits CytaLioTestBase
+
+    Private ReadOnly frm As SelectSong
+
+    ' Songs added to a library, then the program started on it: MDIMain shows the song list.
+    Public Sub New()
+        Dim db As New SongTestData
+        db.AddSong("Amazing Grace", "G", "G  D/F#  Em  C" & vbLf & "Amazing grace how sweet the sound")
+        db.AddSong("Be Thou My Vision", "D", "D  G  D" & vbLf & "Be thou my vision")
+        db.Exec("Insert into SongTitles(SongID, Title) values(1, 'How Sweet the Sound')")
+        Dim main As MDIMain = StartProgram(db.Folder)
+        frm = CytaLio.My.MyProject.Forms.SelectSong
+        Assert.Same(frm, main.ActiveMdiChild)
+    End Sub
+
+    <Fact>
+    Public Sub TitlesAndFirstLinesAreListed()
+        Assert.Equal({"Amazing Grace", "Be Thou My Vision", "How Sweet the Sound"}, (From r As DataRow In frm.DSTitles.Tables(0).Rows Select CStr(r("Title"))).ToArray)
+        Assert.Equal(3, frm.lbTitles.Items.Count)
+        frm.RadioButton2.Checked = True
+        Assert.Equal(2, frm.lbTitles.Items.Count)
+        Assert.Equal("Amazing grace how sweet the sound", frm.lbTitles.Text)
+        Assert.Equal("Amazing Grace", frm.DSFirstLines.Tables(0).Rows(0)("Title"))
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingShowsTheSheetAndTheKeyListShowsItInAnotherKey()
+        frm.lbTitles.SelectedIndex = 2
+        Assert.Equal("How Sweet the Sound", frm.curSong.CurrentTitle)
+        Assert.Contains("G  D/F#  Em  C", frm.rtbPreview.Text)
+        Assert.Equal("G", frm.cbachgKey.Text)
+        Assert.Same(frm.curSong, curSongs("1"))
+
+        frm.cbachgKey.SelectedIndex = 3
+        Assert.Equal("A  E/G#  F#m  D" & vbLf & "Amazing grace how sweet the sound", frm.rtbPreview.Text)
+        Assert.Equal(2, frm.curSong.SongKey.TransValue)
+        ' Back down to Bb: flats, from the song's own key.
+        frm.cbachgKey.SelectedIndex = 2
+        Assert.StartsWith("Bb  F/A  Gm  Eb", frm.rtbPreview.Text)
+    End Sub
+
+    <Fact>
+    Public Sub NextAndPreviousMoveThroughTheList()
+        frm.MoveTonext(1)
+        Assert.Equal("Be Thou My Vision", frm.curSong.CurrentTitle)
+        Assert.Contains("Be thou my vision", frm.rtbPreview.Text)
+        frm.MoveTonext(1)
+        frm.MoveTonext(1)
+        Assert.Equal(2, frm.lbTitles.SelectedIndex)
+        frm.MoveToPrev(1)
+        frm.MoveToPrev(1)
+        frm.MoveToPrev(1)
+        Assert.Equal(0, frm.lbTitles.SelectedIndex)
+        Assert.Equal("Amazing Grace", frm.curSong.CurrentTitle)
+    End Sub
+End Class
