@@ -7,7 +7,6 @@ Imports System.Math
 Partial Public Class FullScreenNew
     Inherits System.Windows.Forms.Form
 
-    Private Const VK_LEFT As Integer = &H25
 
 
     ''' <summary>

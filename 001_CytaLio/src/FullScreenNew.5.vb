@@ -400,7 +400,7 @@ Partial Public Class FullScreenNew
                 End If
 
                 ' Music pages get a white form background unless the user chose music colour.
-                If CurrentUser.MusicColour = False Then BackColor = Color.White
+                BackColor = If(CurrentUser.MusicColour, CurrentUser.userRTFColour.BackColour, Color.White)
                 curImage = 1 - imgToPage
             Case 2
                 ' Mode 2 adds one viewer beyond the music pages to hold the chord sheet, but

@@ -212,6 +212,10 @@ Partial Public Class FullScreenNew
         lblpaging.Text = lblCurrPage & " of " & totPg & strFretNo
         ' The label is right-aligned just left of btnPaging, whether or not the button is visible.
         lblpaging.Left = Me.Width - lblpaging.Width - btnPaging.Width
+        ' Viewers added since may be stacked above them (Mono): the buttons and label go back on top.
+        btnPL.BringToFront()
+        btnPaging.BringToFront()
+        lblpaging.BringToFront()
 
     End Sub
     Private Sub CheckMouseUp(ByVal sender As Object, ByVal ebutton As System.Windows.Forms.MouseEventArgs)
@@ -345,7 +349,7 @@ Partial Public Class FullScreenNew
 
         ' transposeText overwrites TransValue with the single step. The wrapped total is written
         ' back on the next line, so keep these two lines in this order.
-        transposeText(CShort(sInt))
+        If Not mySong.DisplayCapoChords Then transposeText(CShort(sInt)) ' capo chords keep their shapes; the capo moves
         mySong.SongKey.TransValue = CShort(tempint)
         If mySong.DisplayCapoChords = True Then
             mySong.CapoDisplayText = rtbhidden.Rtf
@@ -374,7 +378,7 @@ Partial Public Class FullScreenNew
 
         mySong.SongKey.setTransposeKey(tempint)
 
-        transposeText(CShort(sint))
+        If Not curPLSong.PLDisplayCapoChords Then transposeText(CShort(sint)) ' capo chords keep their shapes; the capo moves
 
         ' The song's own TransValue is reset to 0 because the playlist transposition is kept in
         ' PLTransVal. Transposing inside a playlist therefore leaves the song's own setting at

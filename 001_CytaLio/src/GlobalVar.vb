@@ -329,6 +329,7 @@ Public Module GlobalVar
     ''' <summary>
     ''' Builds thisSong.DisplayText from its chord sheet, in the key it is shown in (SongKey), coloured
     ''' and with its details, and its lyrics when it has no lyrics of its own; rtb is a work box.
+    ''' A song shown with capo chords gets CapoDisplayText too: the shapes of CapoKey.TransposeKey.
     ''' </summary>
     Public Sub setDisplayText(ByVal thisSong As Song, ByVal rtb As RichTextBox)
         loadSheet(rtb, thisSong.SongFile)
@@ -338,6 +339,13 @@ Public Module GlobalVar
         thisSong.DisplayText = rtb.Rtf
         If thisSong.LyricsFile = "" Then thisSong.Lyrics = If(rtb.Text <> "", ExtractLyrics(rtb, thisSong), "")
         thisSong.CapoDisplayText = Nothing
+        If thisSong.DisplayCapoChords And rtb.Lines.Count > 0 Then
+            thisSong.CapoKey.keyEuro = thisSong.sLanguage
+            thisSong.CapoKey.setKeyCol(thisSong.CapoKey.TransposeKey)
+            thisSong.CapoKey.CurrentKey = thisSong.SongKey.TransposeKey
+            CreateCapoChords(rtb, thisSong, thisSong.CapoKey)
+            thisSong.CapoDisplayText = rtb.Rtf
+        End If
     End Sub
 
     ''' <summary>
@@ -409,4 +417,86 @@ Public Module GlobalVar
         Return New pmlink.PMPart
     End Function
 #End Region
+
+#Region "Full screen"
+    ''' <summary>Set by frmCanvas when a key closes it, so that the key is not acted on again.</summary>
+    Public gCanvas As Boolean = False
+    ''' <summary>Type-ahead in the full-screen view's search box.</summary>
+    Public AutoComplete As Boolean = True
+    ''' <summary>The songs shown in the full-screen view, keyed by usage type and SongID.</summary>
+    Public curDisplayedSongs As New Collection
+    ''' <summary>The shared audio player, used while the playlist panel is hidden.</summary>
+    Public WMediaPlayer As WMPLib.WindowsMediaPlayer
+
+    ''' <summary>
+    ''' Records the usage of each displayed song in SongUsage (its UsageType: 0 chords, 1 music,
+    ''' 3 both), for this user, and empties the list.
+    ''' </summary>
+    Public Sub AddToStats()
+        Try
+            Using con As New VistaDBConnection(dbConnections.curConString)
+                con.Open()
+                For Each thisSong As Song In curDisplayedSongs
+                    Dim cmd As VistaDBCommand = con.CreateCommand
+                    cmd.CommandText = "Insert into SongUsage (SongID, UsageDate, UsageType, userID) values (@SongID, @UsageDate, @UsageType, @userID)"
+                    cmd.Parameters.AddWithValue("@SongID", thisSong.SongID)
+                    cmd.Parameters.AddWithValue("@UsageDate", Now)
+                    cmd.Parameters.AddWithValue("@UsageType", thisSong.UsageType)
+                    cmd.Parameters.AddWithValue("@userID", dbConnections.userID)
+                    cmd.ExecuteNonQuery()
+                Next
+                con.Close()
+            End Using
+        Catch ex As Exception
+            ShowWarningMessagbox(ex.Message, LanguageStrings.getLangMessage("Error"), "OK", "")
+        End Try
+        curDisplayedSongs.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' Swaps the playlist entry thisPLSong with the one below it and shows its title there in lb;
+    ''' the caller sets the upper line, the selection and PLIndex.
+    ''' </summary>
+    Public Sub MovePLDown(ByVal lb As ListBox, ByVal thisPLSong As PLSong)
+        Dim indx As Integer = curPlaylist.SongList.IndexOf(thisPLSong)
+        If indx < 0 Or indx >= curPlaylist.SongList.Count - 1 Then Exit Sub
+        curPlaylist.SongList(indx) = curPlaylist.SongList(indx + 1)
+        curPlaylist.SongList(indx + 1) = thisPLSong
+        lb.Items(indx + 1) = thisPLSong.Title
+    End Sub
+
+    ''' <summary>
+    ''' Plays or pauses a song's audio (a file name in the audio folder, or a full path) through
+    ''' the shared player; the volume is the user's and is kept on pause.
+    ''' </summary>
+    Public Sub PlaySongAudio(ByVal strAudioPath As String)
+        If strAudioPath Is Nothing OrElse strAudioPath = "" Then Exit Sub
+        Dim strPath As String = strAudioPath
+        If InStr(strAudioPath, "\") = 0 Then strPath = audioFolder & "\" & strAudioPath
+        If Not My.Computer.FileSystem.FileExists(strPath) Then
+            ShowWarningMessagbox(LanguageStrings.getLangMessage("Audio file not found") & ": " & strPath, LanguageStrings.getLangMessage("Audio"), "OK", "")
+            Exit Sub
+        End If
+        If WMediaPlayer IsNot Nothing AndAlso WMediaPlayer.URL = strPath Then
+            If WMediaPlayer.playState = WMPLib.WMPPlayState.wmppsPlaying Then
+                CurrentUser.aVolume = WMediaPlayer.settings.volume
+                CurrentUser.saveAudioVolume()
+                WMediaPlayer.controls.pause()
+            Else
+                WMediaPlayer.settings.volume = CurrentUser.aVolume
+                WMediaPlayer.controls.play()
+            End If
+        Else
+            If WMediaPlayer IsNot Nothing Then WMediaPlayer.close()
+            WMediaPlayer = New WMPLib.WindowsMediaPlayer
+            WMediaPlayer.settings.volume = CurrentUser.aVolume
+            WMediaPlayer.URL = strPath
+        End If
+    End Sub
+#End Region
 End Module
+
+''' <summary>The first line shown by a scrolling display.</summary>
+Public NotInheritable Class MoveDisplay
+    Public Shared iLine As Integer = 0
+End Class

@@ -38,6 +38,7 @@ Partial Class SelectSong
         Me.lblTitle = New System.Windows.Forms.Label()
         Me.pnlTools = New System.Windows.Forms.Panel()
         Me.btnEdit = New System.Windows.Forms.Button()
+        Me.btnFullScreen = New System.Windows.Forms.Button()
         Me.cbachgKey = New Syncfusion.WinForms.ListView.SfComboBox()
         Me.lblKey = New System.Windows.Forms.Label()
         Me.btnNext = New System.Windows.Forms.Button()
@@ -207,6 +208,7 @@ Partial Class SelectSong
         '
         'pnlTools
         '
+        Me.pnlTools.Controls.Add(Me.btnFullScreen)
         Me.pnlTools.Controls.Add(Me.btnEdit)
         Me.pnlTools.Controls.Add(Me.cbachgKey)
         Me.pnlTools.Controls.Add(Me.lblKey)
@@ -226,6 +228,15 @@ Partial Class SelectSong
         Me.btnEdit.TabIndex = 4
         Me.btnEdit.Text = "Edit song"
         Me.btnEdit.UseVisualStyleBackColor = True
+        '
+        'btnFullScreen
+        '
+        Me.btnFullScreen.Location = New System.Drawing.Point(406, 6)
+        Me.btnFullScreen.Name = "btnFullScreen"
+        Me.btnFullScreen.Size = New System.Drawing.Size(90, 24)
+        Me.btnFullScreen.TabIndex = 5
+        Me.btnFullScreen.Text = "Full screen"
+        Me.btnFullScreen.UseVisualStyleBackColor = True
         '
         'cbachgKey
         '
@@ -301,6 +312,7 @@ Partial Class SelectSong
     Friend WithEvents lblTitle As System.Windows.Forms.Label
     Friend WithEvents pnlTools As System.Windows.Forms.Panel
     Friend WithEvents btnEdit As System.Windows.Forms.Button
+    Friend WithEvents btnFullScreen As System.Windows.Forms.Button
     Friend WithEvents cbachgKey As Syncfusion.WinForms.ListView.SfComboBox
     Friend WithEvents lblKey As System.Windows.Forms.Label
     Friend WithEvents btnNext As System.Windows.Forms.Button

@@ -27,6 +27,7 @@ Public Class SelectSong
 
     Private mbKeyLoading As Boolean = False
     Private rtbWork As New pmlink.ExtendedRichTextBox.RichTextBoxPrintCtrl
+    Private fsView As FullScreenNew
 
     ' The rows of cbachgKey, from C down a semitone at a time to C.
     Private Shared ReadOnly keyRows() As String = {"C", "B", "Bb", "A", "Ab", "G", "F#", "F", "E", "Eb", "D", "C#", "C"}
@@ -236,7 +237,7 @@ Public Class SelectSong
 
     ''' <summary>
     ''' Rebuilds the song's display text in strKey (a minor song in its minor): its chord lines are
-    ''' moved from the key it is written in. Capo chords are built again from it when next shown.
+    ''' moved from the key it is written in, and its capo chords from that.
     ''' </summary>
     Public Sub showInKey(ByVal thisSong As Song, ByVal strKey As String)
         With thisSong.SongKey
@@ -299,6 +300,7 @@ Public Class SelectSong
             .PLCapoKey.CurrentKey = curSong.CapoKey.CurrentKey
             .PLCapoKey.TransposeKey = curSong.CapoKey.TransposeKey
             .PLDisplayCapoChords = curSong.DisplayCapoChords
+            .PLCapoDisplayText = curSong.CapoDisplayText
         End With
         curPlaylist.SongList.Add(newPLSong)
         showPlaylist()
@@ -312,9 +314,67 @@ Public Class SelectSong
         If mbPlaylist Then showSelected(False)
     End Sub
 
-    ' The full-screen view (FullScreenNew, the next issue) opens here too: on curSong or the
-    ' playlist entry chosen, from a button beside btnEdit and a double-click on either list, with
-    ' fScreenLoaded set while it is open and SongMoved showing the next song in it.
+    ''' <summary>
+    ''' Opens the full-screen view over the screen, on the playlist entry chosen when the playlist is
+    ''' in use, else on curSong; the view shows the playlist panel at once when AutoPL is set.
+    ''' </summary>
+    Public Sub showFullScreen()
+        If curSong Is Nothing Then Exit Sub
+        If fScreenLoaded AndAlso fsView IsNot Nothing AndAlso Not fsView.IsDisposed Then
+            fsView.Activate()
+            Exit Sub
+        End If
+        fsView = New FullScreenNew
+        fsView.StartPosition = FormStartPosition.Manual
+        fsView.Bounds = Screen.FromControl(Me).Bounds
+        If mbPlaylist And lbPlaylist.SelectedIndex >= 0 Then
+            fsView.PLIndex = lbPlaylist.SelectedIndex
+            fsView.listType = 0
+            fsView.Show()
+            fsView.setupPL()
+            fsView.getPLSong()
+        Else
+            curSong.ChordLines = Nothing
+            fsView.mySong = curSong
+            fsView.listType = 1
+            fsView.Show()
+            fsView.setupPL()
+            fsView.DisplaySong()
+        End If
+        fScreenLoaded = True
+        If CurrentUser.AutoPL Then
+            fsView.DisplayPlaylist()
+            fsView.ResizePics()
+        End If
+    End Sub
+
+    ' Next and previous show their song in the open full-screen view.
+    Private Sub SelectSong_SongMoved(ByVal thisSong As Song) Handles Me.SongMoved
+        If Not fScreenLoaded OrElse fsView Is Nothing OrElse fsView.IsDisposed OrElse thisSong Is Nothing Then Exit Sub
+        If mbPlaylist Then
+            fsView.PLIndex = lbPlaylist.SelectedIndex
+            fsView.getPLSong()
+        Else
+            thisSong.ChordLines = Nothing
+            fsView.mySong = thisSong
+            fsView.DisplaySong()
+        End If
+    End Sub
+
+    Private Sub btnFullScreen_Click(sender As Object, e As EventArgs) Handles btnFullScreen.Click
+        showFullScreen()
+    End Sub
+
+    Private Sub lbTitles_DoubleClick(sender As Object, e As EventArgs) Handles lbTitles.DoubleClick, lbPlaylist.DoubleClick
+        showFullScreen()
+    End Sub
+
+    Private Sub lbTitles_KeyDown(sender As Object, e As KeyEventArgs) Handles lbTitles.KeyDown, lbPlaylist.KeyDown
+        If e.KeyCode = Keys.Return Then
+            e.Handled = True
+            showFullScreen()
+        End If
+    End Sub
 
     Private Sub btnEdit_Click(sender As Object, e As EventArgs) Handles btnEdit.Click
         If curSong Is Nothing Then Exit Sub
