@@ -458,15 +458,15 @@ Partial Public Class FullScreenNew
     Private Sub setListSource()
         With lbTitles
             ' Either source lists songs keyed by SongID: RadioButton1 by title, otherwise by first
-            ' line.
+            ' line. The members come first, so the search box takes the row's text, not the row.
             If RadioButton1.Checked Then
-                .DataSource = SelectSong.DSTitles.Tables(0)
                 .DisplayMember = "Title"
                 .ValueMember = "SongID"
+                .DataSource = SelectSong.DSTitles.Tables(0)
             Else
-                .DataSource = SelectSong.DSFirstLines.Tables(0)
                 .DisplayMember = "FirstLine"
                 .ValueMember = "SongID"
+                .DataSource = SelectSong.DSFirstLines.Tables(0)
             End If
         End With
     End Sub

@@ -267,7 +267,7 @@ Partial Public Class FullScreenNew
 
 
                 ' A fresh entry is built from the upper song field by field, including its capo
-                ' key. Only the fields set here move with it.
+                ' key and its playlist notes.
                 Dim strPLSong As New PLSong
 
                 With strPLSong
@@ -290,6 +290,7 @@ Partial Public Class FullScreenNew
                     .PLCapoKey.chgFlat(.PLCapoKey.TransposeKey)
                     .PLDisplayCapoChords = topPLSong.PLDisplayCapoChords
                     .PLCapoDisplayText = topPLSong.PLCapoDisplayText
+                    .PLNotes = topPLSong.PLNotes
 
                 End With
 

@@ -286,6 +286,8 @@ Partial Public Class FullScreenNew
             setPictureBoxes()
         End If
         rtbNotes.Text = mySong.Notes
+        ' A song shown outside a playlist entry: its own notes are the ones to edit.
+        mbDisplayNow = True
         ShowAudio()
         If CurrentUser.AutoTempo = True Then ShowTempo()
     End Sub

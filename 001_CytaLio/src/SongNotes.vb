@@ -86,6 +86,8 @@ Public Class SongNotes
         End Try
         If saved Then
             pSong.Notes = rtbNotes.Text
+            ' The full-screen view showing this song shows the new notes in its panel too.
+            If TypeOf Owner Is FullScreenNew AndAlso CType(Owner, FullScreenNew).mySong Is pSong Then CType(Owner, FullScreenNew).rtbNotes.Text = rtbNotes.Text
             Try
                 CType(curSongs.Item(CStr(pSong.SongID)), Song).Notes = rtbNotes.Text
             Catch ex As Exception
