@@ -64,8 +64,9 @@ Public Class CytaLioRegisterTests
         Assert.True(frm.cbCountry.Items.Count > 50)
         Assert.Equal("UNITED KINGDOM", frm.cbCountry.Text)
         Dim shown As Bitmap = CType(frm.PictureBox2.Image, Bitmap)
-        Assert.Equal(CytaLio.My.Resources.essentialsActivationfr002.GetPixel(0, 0), shown.GetPixel(0, 0))
-        Assert.NotEqual(CytaLio.My.Resources.EssentialsActivation002.GetPixel(0, 0), shown.GetPixel(0, 0))
+        ' The blank placeholders differ only in height.
+        Assert.Equal(CytaLio.My.Resources.essentialsActivationfr002.Size, shown.Size)
+        Assert.NotEqual(CytaLio.My.Resources.EssentialsActivation002.Size, shown.Size)
     End Sub
 
     <Fact>

@@ -33,7 +33,7 @@ Partial Public Class FullScreenNew
                         Me.Cursor = System.Windows.Forms.Cursors.Default
                         If (fActive.Name = "SelectSong") Then
                             CType(fActive, SelectSong).fScreenLoaded = False
-                            If lbPlaylist.Items.Count > 0 Then
+                            If lbPlaylist.Items.Count > 0 Or SelectSong.lbPlaylist.Items.Count > 0 Then
                                 ' mbFirst stays False while the SelectSong list is rebuilt from
                                 ' curPlaylist titles, and is set back to True afterwards.
                                 SelectSong.mbFirst = False

@@ -440,7 +440,7 @@ Partial Public Class FullScreenNew
                 stopAudio()
                 gbAudio.Visible = True
                 Return
-            ElseIf InStr(.AudioPath, "\") > 0 Then
+            ElseIf InStr(.AudioPath, "\") > 0 Or IO.Path.IsPathRooted(.AudioPath) Then
                 strPath = .AudioPath
             Else
                 strPath = audioFolder & "\" & .AudioPath

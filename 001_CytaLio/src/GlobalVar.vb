@@ -472,7 +472,7 @@ Public Module GlobalVar
     Public Sub PlaySongAudio(ByVal strAudioPath As String)
         If strAudioPath Is Nothing OrElse strAudioPath = "" Then Exit Sub
         Dim strPath As String = strAudioPath
-        If InStr(strAudioPath, "\") = 0 Then strPath = audioFolder & "\" & strAudioPath
+        If InStr(strAudioPath, "\") = 0 And Not IO.Path.IsPathRooted(strAudioPath) Then strPath = audioFolder & "\" & strAudioPath
         If Not My.Computer.FileSystem.FileExists(strPath) Then
             ShowWarningMessagbox(LanguageStrings.getLangMessage("Audio file not found") & ": " & strPath, LanguageStrings.getLangMessage("Audio"), "OK", "")
             Exit Sub
