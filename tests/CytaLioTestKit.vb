@@ -56,6 +56,20 @@ Public MustInherit Class CytaLioTestBase
         m.Invoke(target, args)
     End Sub
 
+    ''' <summary>A key typed as Mono's message loop hands it on: to the control that has the
+    ''' focus (none: the key is lost), through PreProcessMessage (where dialog keys such as arrows
+    ''' may move the focus), then to that control's window procedure.</summary>
+    Protected Shared Sub TypeKey(key As Keys)
+        Dim getFocus As MethodInfo = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("GetFocus", BindingFlags.NonPublic Or BindingFlags.Static)
+        For Each msg As Integer In {&H100, &H101}
+            Dim c As Control = Control.FromHandle(CType(getFocus.Invoke(Nothing, Nothing), IntPtr))
+            If c Is Nothing Then Exit For
+            Dim m As Message = Message.Create(c.Handle, msg, New IntPtr(key), IntPtr.Zero)
+            If Not c.PreProcessMessage(m) Then Invoke(c, "WndProc", m)
+        Next
+        Application.DoEvents()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             f.Dispose()

@@ -32,6 +32,17 @@ Public Class FullScreenNavigationTests
     End Sub
 
     <Fact>
+    Public Sub ArrowKeysTypedOnTheScreenKeepReachingTheView()
+        OpenView()
+        For Each k As Keys In {Keys.Up, Keys.Down, Keys.Up, Keys.Down}
+            TypeKey(k)
+        Next
+        Assert.Equal(3, Pages()(0))
+        TypeKey(Keys.Escape)
+        Assert.True(View.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub LeftRightGoThroughThePlaylistWhenItHasEntries()
         For Each i As Integer In {2, 0}
             List.lbTitles.SelectedIndex = i

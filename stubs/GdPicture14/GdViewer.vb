@@ -34,6 +34,8 @@ Namespace GdPicture14
 
         Public Sub New()
             SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint Or ControlStyles.ResizeRedraw, True)
+            SetStyle(ControlStyles.Selectable, False)
+            TabStop = False
             DoubleBuffered = True
         End Sub
 
