@@ -5,6 +5,10 @@ Public Class CytaLioRegisterTests
         StartProgram()
         Dim frm As New CytaLio.EssentialsActivation
         frm.Show()
+        Return Fill(frm)
+    End Function
+
+    Private Shared Function Fill(frm As CytaLio.EssentialsActivation) As CytaLio.EssentialsActivation
         frm.tbForename.Text = "Jo"
         frm.tbSurname.Text = "Bloggs"
         frm.tbemail1.Text = "jo@example.org"
@@ -42,15 +46,29 @@ Public Class CytaLioRegisterTests
     End Sub
 
     <Fact>
-    Public Sub TheServiceRefusesAndTheDialogStaysOpen()
-        Dim frm As CytaLio.EssentialsActivation = OpenFilled()
-        Using boxes As New Dialogs
-            frm.OK_Button.PerformClick()
-            Assert.Equal(1, boxes.Seen.Count)
-            Assert.StartsWith("Registration has failed.: Registration has failed.", boxes.Seen(0))
+    Public Sub TheServiceRefusesTheDialogStaysOpenAndTheWaitWindowGoes()
+        Dim main As CytaLio.MDIMain = StartProgram()
+        Dim seen As New List(Of String)
+        Dim openAfterTry As New List(Of Boolean)
+        ' The menu opens the dialog modally: it is driven from a timer while it is up.
+        Using boxes As New Dialogs, tmr As New Timer With {.Interval = 100}
+            AddHandler tmr.Tick, Sub()
+                                     Dim frm As CytaLio.EssentialsActivation = Application.OpenForms.OfType(Of CytaLio.EssentialsActivation).FirstOrDefault
+                                     If frm Is Nothing OrElse Not frm.Visible Then Return
+                                     tmr.Stop()
+                                     For i As Integer = 1 To 2
+                                         Fill(frm).OK_Button.PerformClick()
+                                         openAfterTry.Add(frm.Visible And frm.Enabled And main.Enabled)
+                                     Next
+                                     seen.AddRange(boxes.Seen)
+                                     frm.Cancel_Button.PerformClick()
+                                 End Sub
+            tmr.Start()
+            main.mnuRegister.PerformClick()
         End Using
-        Assert.True(frm.Visible And frm.Enabled)
-        Assert.True(CytaLio.My.MyProject.Forms.MDIMain.Enabled)
+        Assert.Equal(2, seen.Count)
+        Assert.StartsWith("Registration has failed.: Registration has failed.", seen(0))
+        Assert.Equal({True, True}, openAfterTry)
         Assert.Empty(Application.OpenForms.OfType(Of CytaLio.frmWait))
         Assert.False(New CytaLio.UserRegistration().IsRegistered)
     End Sub

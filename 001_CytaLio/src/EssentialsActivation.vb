@@ -29,7 +29,7 @@ Public Class EssentialsActivation
         Dim frm = New frmWait()
         frm.lblwait.Text = LanguageStrings.getLangMessage("Please wait ...")
         frm.FormBorderStyle = FormBorderStyle.FixedSingle
-        ' Every result path below must close frm and re-enable this form and MDIMain.
+        ' Every result path below must dispose frm (under Mono, Close leaves it open while this dialog is modal) and re-enable this form and MDIMain.
         Enabled = False
         MDIMain.Enabled = False
         frm.TopMost = True
@@ -42,7 +42,7 @@ Public Class EssentialsActivation
         Try
             Dim ws As New PMActivationServiceReference.PMActivationServiceSoapClient
             blnSuccess = ws.registerPMEssentials(tbemail1.Text, strTitle, tbForename.Text, tbSurname.Text, strCountry)
-            frm.Close()
+            frm.Dispose()
             Cursor = Cursors.Default
             Enabled = True
             MDIMain.Enabled = True
@@ -60,7 +60,7 @@ Public Class EssentialsActivation
                 Exit Sub
             End If
         Catch ex As Exception
-            frm.Close()
+            frm.Dispose()
             Cursor = Cursors.Default
             Enabled = True
             MDIMain.Enabled = True
