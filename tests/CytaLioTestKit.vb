@@ -56,20 +56,6 @@ Public MustInherit Class CytaLioTestBase
         m.Invoke(target, args)
     End Sub
 
-    ''' <summary>A key typed as Mono's message loop hands it on: to the control that has the
-    ''' focus (none: the key is lost), through PreProcessMessage (where dialog keys such as arrows
-    ''' may move the focus), then to that control's window procedure.</summary>
-    Protected Shared Sub TypeKey(key As Keys)
-        Dim getFocus As MethodInfo = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("GetFocus", BindingFlags.NonPublic Or BindingFlags.Static)
-        For Each msg As Integer In {&H100, &H101}
-            Dim c As Control = Control.FromHandle(CType(getFocus.Invoke(Nothing, Nothing), IntPtr))
-            If c Is Nothing Then Exit For
-            Dim m As Message = Message.Create(c.Handle, msg, New IntPtr(key), IntPtr.Zero)
-            If Not c.PreProcessMessage(m) Then Invoke(c, "WndProc", m)
-        Next
-        Application.DoEvents()
-    End Sub
-
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             f.Dispose()
@@ -118,3 +104,33 @@ Public Class Dialogs
         tmr.Dispose()
     End Sub
 End Class
+
+''' <summary>
+''' Keys typed as Mono's message loop hands them on: to the control that has the focus (none: the
+''' key is lost), through PreProcessMessage (where dialog keys such as arrows may move the focus),
+''' then to that control's window procedure; Control held down in Mono's keyboard state.
+''' </summary>
+Public Module Keyboard
+    Private ReadOnly X11 As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11")
+    Private ReadOnly GetFocus As MethodInfo = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("GetFocus", BindingFlags.NonPublic Or BindingFlags.Static)
+
+    ''' <summary>Types key (with Keys.Control if held); typed, when given, is the character it makes.</summary>
+    Public Sub TypeKey(key As Keys, Optional typed As Integer = 0)
+        Dim kb As Object = X11.GetField("Keyboard", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        Dim state As Byte() = CType(kb.GetType.GetField("key_state_table", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(kb), Byte())
+        state(Keys.ControlKey) = If((key And Keys.Control) = Keys.Control, CByte(&H80), CByte(0))
+        Try
+            Dim c As Control = Nothing
+            For Each msg As Integer In If(typed = 0, {&H100, &H101}, {&H100, &H102, &H101})
+                ' The character goes where its key went down, as TranslateMessage posts it.
+                If msg <> &H102 Then c = Control.FromHandle(CType(GetFocus.Invoke(Nothing, Nothing), IntPtr))
+                If c Is Nothing Then Exit For
+                Dim m As Message = Message.Create(c.Handle, msg, New IntPtr(If(msg = &H102, typed, key And Keys.KeyCode)), IntPtr.Zero)
+                If Not c.PreProcessMessage(m) Then GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {m})
+            Next
+        Finally
+            state(Keys.ControlKey) = 0
+        End Try
+        Application.DoEvents()
+    End Sub
+End Module

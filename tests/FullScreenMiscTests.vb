@@ -139,7 +139,8 @@ Public Class FullScreenMiscTests
         Using d As New Dialogs
             Invoke(fs.pbKeyboard, "OnClick", EventArgs.Empty)
             Assert.StartsWith("Error: ", d.Seen.Single)
-            Assert.Equal({"PMPro Control"}, Modal(Sub() Invoke(fs.btnPaging, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)), Function(f) d.Seen.Count > 1 AndAlso Act(f, "Close")))
+            ' Under the window manager the error box may still be the active form: Close waits for it.
+            Assert.Equal({"PMPro Control"}, Modal(Sub() Invoke(fs.btnPaging, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)), Function(f) d.Seen.Count > 1 AndAlso Act(f, "Close") AndAlso Not f.Visible))
             Assert.Contains("Help-video-Page-navigation", d.Seen(1))
         End Using
     End Sub

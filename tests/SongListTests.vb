@@ -56,4 +56,18 @@ Public Class SongListTests
         Assert.Equal(0, frm.lbTitles.SelectedIndex)
         Assert.Equal("Amazing Grace", frm.curSong.CurrentTitle)
     End Sub
+
+    <Fact>
+    Public Sub CtrlHInTheSongEditorOpensFindAndReplaceAndLeavesTheText()
+        frm.btnEdit.PerformClick()
+        Dim editor As SongEditor = Application.OpenForms.OfType(Of SongEditor).Single
+        Dim rtb As RichTextBox = editor.pnlChords.rtbSong
+        Dim text As String = rtb.Text
+        rtb.Focus()
+        rtb.Select(5, 0)
+        Application.DoEvents()
+        TypeKey(Keys.Control Or Keys.H, 8)
+        Assert.Equal(text, rtb.Text)
+        Assert.Single(Application.OpenForms.OfType(Of frmReplace))
+    End Sub
 End Class

@@ -71,10 +71,10 @@ Public Class SongEditor
 
     Private Sub SongEditor_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.Control And (e.KeyCode = Keys.H Or e.KeyCode = Keys.F) Then
-            e.Handled = True
+            e.SuppressKeyPress = True
             ShowFindReplace()
         ElseIf e.Control And e.KeyCode = Keys.S Then
-            e.Handled = True
+            e.SuppressKeyPress = True
             SaveSong()
         End If
     End Sub
