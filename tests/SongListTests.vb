@@ -9,7 +9,8 @@ Public Class SongListTests
     Public Sub New()
         Dim db As New SongTestData
         db.AddSong("Amazing Grace", "G", "G  D/F#  Em  C" & vbLf & "Amazing grace how sweet the sound")
-        db.AddSong("Be Thou My Vision", "D", "D  G  D" & vbLf & "Be thou my vision")
+        db.AddSong("Be Thou My Vision", "D", "D  G  D" & vbLf & "Be thou my vision", "C")
+        db.Exec("Update Songs set Author = 'John Smyth & Jane Doe' where SongID = 2")
         db.Exec("Insert into SongTitles(SongID, Title) values(1, 'How Sweet the Sound')")
         Dim main As MDIMain = StartProgram(db.Folder)
         frm = CytaLio.My.MyProject.Forms.SelectSong
@@ -69,5 +70,23 @@ Public Class SongListTests
         TypeKey(Keys.Control Or Keys.H, 8)
         Assert.Equal(text, rtb.Text)
         Assert.Single(Application.OpenForms.OfType(Of frmReplace))
+    End Sub
+
+    <Fact>
+    Public Sub ThePreviewShowsCapoChordsInTheUsersColoursUnderTheWholeTitle()
+        CurrentUser.userRTFColour = New pmlink.rtfColour With {.BackColour = Color.White, .Textcol = Color.Green, .ChordCol = Color.Red}
+        Try
+            frm.lbTitles.SelectedIndex = 1
+            Assert.Equal("Be Thou My Vision - John Smyth & Jane Doe  (Capo 2)", frm.lblTitle.Text)
+            Assert.False(frm.lblTitle.UseMnemonic)
+            Dim rtb As RichTextBox = frm.rtbPreview
+            Assert.Equal({"C  F  C", "Be thou my vision"}, rtb.Lines.Take(2))
+            For Each line As Integer In {0, 1}
+                rtb.Select(rtb.GetFirstCharIndexFromLine(line), 1)
+                Assert.Equal(If(line = 0, Color.Red, Color.Green).ToArgb, rtb.SelectionColor.ToArgb)
+            Next
+        Finally
+            CurrentUser.userRTFColour = Nothing
+        End Try
     End Sub
 End Class

@@ -204,6 +204,7 @@ Partial Class SelectSong
         Me.lblTitle.Padding = New System.Windows.Forms.Padding(4, 0, 0, 0)
         Me.lblTitle.Size = New System.Drawing.Size(596, 28)
         Me.lblTitle.TabIndex = 1
+        Me.lblTitle.UseMnemonic = False
         Me.lblTitle.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'pnlTools

@@ -213,8 +213,10 @@ Public Class SelectSong
                     strTitle &= "  (Capo " & CStr(If(.CapoKey.TransValue > 0, 12 - .CapoKey.TransValue, -.CapoKey.TransValue)) & ")"
                 End If
                 lblTitle.Text = strTitle
-                rtbPreview.BackColor = CurrentUser.userRTFColour.BackColour
-                loadSheet(rtbPreview, .DisplayText)
+                ' A song shown with capo chords shows the shapes played; the colours are set again,
+                ' as the RTF that Mono writes loses the text colour.
+                loadSheet(rtbPreview, If(.DisplayCapoChords AndAlso .CapoDisplayText IsNot Nothing, .CapoDisplayText, .DisplayText))
+                setColour(rtbPreview, thisSong)
                 Dim intRow As Integer = keyRow(.SongKey.TransposeKey)
                 cbachgKey.SelectedIndex = If(intRow < 0, 0, intRow)
             End With
