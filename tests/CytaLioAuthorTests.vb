@@ -110,4 +110,17 @@ Public Class CytaLioAuthorTests
         Assert.True(frm.IsDisposed)
         Assert.Equal(0L, CLng(Sql("select count(*) from Author where Surname = 'Doh'")))
     End Sub
+
+    <Fact>
+    Public Sub TheNavigatorsImageOnlyButtonsCanBeSeen()
+        Dim main As CytaLio.MDIMain = StartProgram()
+        main.mnuAuthors.PerformClick()
+        Dim frm As CytaLio.AuthorMaint = main.MdiChildren.OfType(Of CytaLio.AuthorMaint).Single
+        Dim shown As List(Of ToolStripButton) = frm.AllAuthorsBindingNavigator.Items.OfType(Of ToolStripButton).Where(Function(b) b.DisplayStyle = ToolStripItemDisplayStyle.Image).ToList
+        Assert.Equal(8, shown.Count)
+        For Each b As ToolStripButton In shown
+            Dim bmp As Bitmap = CType(b.Image, Bitmap)
+            Assert.Equal({255, 255}, {bmp.GetPixel(0, 0).A, bmp.GetPixel(bmp.Width \ 2, bmp.Height \ 2).A})
+        Next
+    End Sub
 End Class
