@@ -13,10 +13,11 @@ Public Class CytaLioRegistrationStateTests
 
     <Fact>
     Public Sub TheWaitCursorLastsAsLongAsTheHourGlass()
-        StartProgram()
+        Dim main As CytaLio.MDIMain = StartProgram()
         Using busy As New CytaLio.HourGlass
-            Assert.True(Application.UseWaitCursor)
+            Assert.Same(Cursors.WaitCursor, main.Cursor)
         End Using
         Assert.False(Application.UseWaitCursor)
+        Assert.Same(Cursors.Default, main.Cursor)
     End Sub
 End Class

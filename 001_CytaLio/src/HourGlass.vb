@@ -17,6 +17,12 @@ Public Class HourGlass
             ' Skipping unchanged values avoids sending a needless refresh message.
             If value <> Application.UseWaitCursor Then
                 Application.UseWaitCursor = value
+                ' Mono sets each open form's cursor when the flag is set and leaves it when cleared.
+                If Not value Then
+                    For Each frm As Form In Application.OpenForms
+                        If frm.Cursor Is Cursors.WaitCursor Then frm.Cursor = Cursors.Default
+                    Next
+                End If
                 Dim f As Form = Form.ActiveForm
                 If f IsNot Nothing Then
                     If Not String.IsNullOrEmpty(f.Handle.ToString) Then
