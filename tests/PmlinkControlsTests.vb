@@ -28,6 +28,8 @@ Public Class PmlinkControlsTests
             f.tball.Text = "grace"
             ' title, topic and author fields all count for the "all" box; sorted by title
             Assert.Equal(2, f.lbList.Items.Count)
+            f.lbList.SelectedIndex = 1
+            Assert.Equal("Scott Wesley Brown; Faith", f.lblDetails.Text)
             f.tball.Text = "newton"
             Assert.Equal(1, f.lbList.Items.Count)
             f.tball.Text = " "

@@ -116,10 +116,10 @@ Public Class FindSong
 
             Catch ex As Exception
             End Try
-            mbfirst = False
         Else
             lbList.DataSource = Nothing
         End If
+        mbfirst = False
     End Sub
 
     Private Sub tbTitle_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbTitle.GotFocus
