@@ -194,6 +194,42 @@ Public Class ImagectlTests
         Assert.Equal(Color.FromArgb(151, 151, 151).ToArgb, bmp.GetPixel(10, 10).ToArgb)
     End Sub
 
+    ''' <summary>
+    ''' A 1-bit BMP of w x 20, white, with the black rectangles given (x, y, width, height).
+    ''' </summary>
+    Private Function MakeBitonal(w As Integer, ParamArray blacks() As Rectangle) As String
+        Dim p = Path.Combine(pDir, "page" & w & ".bmp")
+        Using bmp As New Bitmap(w, 20, Imaging.PixelFormat.Format1bppIndexed)
+            Dim data = bmp.LockBits(New Rectangle(0, 0, w, 20), Imaging.ImageLockMode.WriteOnly, bmp.PixelFormat)
+            Dim bits(data.Stride * 20 - 1) As Byte
+            For y = 0 To 19
+                For x = 0 To w - 1
+                    If Not blacks.Any(Function(r) r.Contains(x, y)) Then bits(y * data.Stride + (x >> 3)) = CByte(bits(y * data.Stride + (x >> 3)) Or (&H80 >> (x And 7)))
+                Next
+            Next
+            Runtime.InteropServices.Marshal.Copy(bits, 0, data.Scan0, bits.Length)
+            bmp.UnlockBits(data)
+            bmp.Save(p, Imaging.ImageFormat.Bmp)
+        End Using
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub BitonalPages_DotRemovalAndCropKeepWholeRows()
+        For Each w In {104, 100}
+            Dim ctl = NewCtl(1)
+            ctl.displaySingleImage(MakeBitonal(w, New Rectangle(50, 8, 2, 2), New Rectangle(10, 5, 6, 6)))
+            ctl.ApplyImageFilters(True, False, False, False, 0, 0)
+            Dim bmp = Saved(ctl)
+            Dim blacks = From y In Enumerable.Range(0, 20) From x In Enumerable.Range(0, w) Where bmp.GetPixel(x, y).GetBrightness < 0.5 Select x
+            Assert.Equal(36, blacks.Count)
+            Assert.True(blacks.All(Function(x) x >= 10 And x < 16), w & " px")
+            ctl.cropImage(8, 0, CInt(ctl.mypb.PageWidth / 2), CInt(ctl.mypb.PageHeight))
+            bmp = Saved(ctl)
+            Assert.Equal(36, (From y In Enumerable.Range(0, 20) From x In Enumerable.Range(0, bmp.Width) Where bmp.GetPixel(x, y).GetBrightness < 0.5).Count)
+        Next
+    End Sub
+
     <Fact>
     Public Sub GetImagename_PngKeepsItsName()
         Dim pics = Directory.CreateDirectory(Path.Combine(pDir, "pics")).FullName

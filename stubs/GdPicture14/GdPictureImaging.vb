@@ -67,7 +67,7 @@ Namespace GdPicture14
                     Using img As New Bitmap(fs)
                         Dim copy As Bitmap
                         If (img.PixelFormat And PixelFormat.Indexed) <> 0 Then
-                            copy = img.Clone(New Rectangle(0, 0, img.Width, img.Height), img.PixelFormat)
+                            copy = CopyIndexed(img, New Rectangle(0, 0, img.Width, img.Height))
                         Else
                             copy = CopyAs(img, PixelFormat.Format32bppArgb)
                         End If
@@ -534,7 +534,7 @@ Namespace GdPicture14
         Private Shared Function CopyArea(ByVal bmp As Bitmap, ByVal area As Rectangle) As Bitmap
             Dim dst As Bitmap
             If (bmp.PixelFormat And PixelFormat.Indexed) <> 0 Then
-                dst = bmp.Clone(area, bmp.PixelFormat)
+                dst = CopyIndexed(bmp, area)
             Else
                 dst = New Bitmap(area.Width, area.Height, PixelFormat.Format32bppArgb)
                 Using g = Graphics.FromImage(dst)
@@ -543,6 +543,36 @@ Namespace GdPicture14
                 End Using
             End If
             KeepResolution(dst, bmp)
+            Return dst
+        End Function
+
+        ''' <summary>
+        ''' An area of an indexed image in a new bitmap of its format and palette, copied row by row
+        ''' (under Mono, Bitmap.Clone gives such images rows a byte too short).
+        ''' </summary>
+        Private Shared Function CopyIndexed(ByVal src As Bitmap, ByVal area As Rectangle) As Bitmap
+            Dim dst As New Bitmap(area.Width, area.Height, src.PixelFormat)
+            dst.Palette = src.Palette
+            Dim bpp = Image.GetPixelFormatSize(src.PixelFormat)
+            Dim sData = src.LockBits(New Rectangle(0, 0, src.Width, src.Height), ImageLockMode.ReadOnly, src.PixelFormat)
+            Dim dData = dst.LockBits(New Rectangle(0, 0, area.Width, area.Height), ImageLockMode.WriteOnly, src.PixelFormat)
+            Try
+                Dim sRow(sData.Stride - 1) As Byte
+                Dim dRow(dData.Stride - 1) As Byte
+                For y = 0 To area.Height - 1
+                    Marshal.Copy(IntPtr.Add(sData.Scan0, (area.Y + y) * sData.Stride), sRow, 0, sRow.Length)
+                    Array.Clear(dRow, 0, dRow.Length)
+                    For x = 0 To area.Width - 1
+                        Dim sBit = (area.X + x) * bpp, dBit = x * bpp
+                        Dim value = (sRow(sBit >> 3) >> (8 - bpp - (sBit And 7))) And ((1 << bpp) - 1)
+                        dRow(dBit >> 3) = CByte(dRow(dBit >> 3) Or (value << (8 - bpp - (dBit And 7))))
+                    Next
+                    Marshal.Copy(dRow, 0, IntPtr.Add(dData.Scan0, y * dData.Stride), dRow.Length)
+                Next
+            Finally
+                src.UnlockBits(sData)
+                dst.UnlockBits(dData)
+            End Try
             Return dst
         End Function
 
