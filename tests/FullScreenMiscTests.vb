@@ -118,7 +118,7 @@ Public Class FullScreenMiscTests
         Key(Keys.T)
         Dim tmp As Tempo = Application.OpenForms.OfType(Of Tempo).Single
         Assert.Equal("90", tmp.lblTempo.Text)
-        Assert.True(tmp.Beating)
+        Assert.Equal(Color.Crimson, tmp.pnlBeat.BackColor)
         Key(Keys.M)
         Assert.Empty(Application.OpenForms.OfType(Of Tempo))
         fs.DisplayPlaylist()

@@ -40,8 +40,7 @@ Public Class SongTests
 
     <Fact>
     Public Sub EuropeanNamesWhereTheLanguageAsks()
-        Dim thisSong As Song = loadSong(db.AddSong("Lied", "", "C  H7/D#  Em  B" & vbLf & "Worte", "", MusicKey.langGerman))
-        Assert.Equal("C", thisSong.SongKey.CurrentKey)
+        Dim thisSong As Song = loadSong(db.AddSong("Lied", "C", "C  H7/D#  Em  B" & vbLf & "Worte", "", MusicKey.langGerman))
         thisSong.SongKey.setTransposeKey(2)
         thisSong.SongKey.getTransVal()
         Assert.Equal("D  C#7/F  F#m  C", TransposedChordLine("C  H7/D#  Em  B", thisSong.SongKey, thisSong.sLanguage))

@@ -30,7 +30,6 @@ Partial Class EditPLNotes
         Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel()
         Me.btnCancel = New System.Windows.Forms.Button()
         Me.btnOK = New System.Windows.Forms.Button()
-        Me.btnCopy = New System.Windows.Forms.Button()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.FlowLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
@@ -95,7 +94,6 @@ Partial Class EditPLNotes
         '
         Me.FlowLayoutPanel1.Controls.Add(Me.btnCancel)
         Me.FlowLayoutPanel1.Controls.Add(Me.btnOK)
-        Me.FlowLayoutPanel1.Controls.Add(Me.btnCopy)
         Me.FlowLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FlowLayoutPanel1.FlowDirection = System.Windows.Forms.FlowDirection.RightToLeft
         Me.FlowLayoutPanel1.Margin = New System.Windows.Forms.Padding(0)
@@ -118,14 +116,6 @@ Partial Class EditPLNotes
         Me.btnOK.TabIndex = 1
         Me.btnOK.Text = "OK"
         Me.btnOK.UseVisualStyleBackColor = True
-        '
-        'btnCopy
-        '
-        Me.btnCopy.Name = "btnCopy"
-        Me.btnCopy.Size = New System.Drawing.Size(130, 27)
-        Me.btnCopy.TabIndex = 3
-        Me.btnCopy.Text = "Copy song notes"
-        Me.btnCopy.UseVisualStyleBackColor = True
         '
         'EditPLNotes
         '
@@ -156,5 +146,4 @@ Partial Class EditPLNotes
     Friend WithEvents FlowLayoutPanel1 As FlowLayoutPanel
     Friend WithEvents btnCancel As Button
     Friend WithEvents btnOK As Button
-    Friend WithEvents btnCopy As Button
 End Class

@@ -51,10 +51,6 @@ Public Class EditPLNotes
         rtbPLNotes.Select()
     End Sub
 
-    Private Sub btnCopy_Click(sender As Object, e As EventArgs) Handles btnCopy.Click
-        rtbPLNotes.Text = rtbSongNotes.Text
-    End Sub
-
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         If pPLSong Is Nothing Then pPLSong = New PLSong
         pPLSong.PLNotes = rtbPLNotes.Text

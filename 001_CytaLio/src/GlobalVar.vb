@@ -131,7 +131,7 @@ Public Module GlobalVar
 
     ''' <summary>
     ''' Fills thisSong from its Songs row: details, chord sheet (kept as RTF), pages, key, capo key
-    ''' and display settings. A song without a key takes the first chord of its sheet as its key.
+    ''' and display settings.
     ''' </summary>
     Public Sub setThisSong(ByVal thisSong As Song, ByVal intSongID As Integer)
         Dim dt As New DataTable
@@ -159,7 +159,6 @@ Public Module GlobalVar
             .Notes = fieldText(row, "Notes")
             .AudioPath = fieldText(row, "AudioPath")
             .Tempo = fieldInt(row, "Tempo")
-            .FirstLine = fieldText(row, "FirstLine")
             loadSheet(rtb, fieldText(row, "SongFile"))
             .SongFile = rtb.Rtf
             .Pages = countPages(rtb.Text)
@@ -174,7 +173,6 @@ Public Module GlobalVar
             .sLanguage = fieldInt(row, "Language")
 
             Dim strKey As String = fieldText(row, "SongKey").Trim
-            If strKey = "" Then strKey = firstChordKey(rtb, .sLanguage)
             If strKey <> "" And fieldInt(row, "Minor") = 1 And Not MusicKey.isMinor(strKey) Then strKey &= "m"
             .SongKey = New MusicKey
             .SongKey.keyEuro = .sLanguage
@@ -195,28 +193,6 @@ Public Module GlobalVar
         End With
         rtb.Dispose()
     End Sub
-
-    ' The key of the first chord of the sheet ("Em7" gives "Em"), or "".
-    Private Function firstChordKey(ByVal rtb As RichTextBox, ByVal intLang As Integer) As String
-        For Each strLine As String In rtb.Lines
-            If MusicKey.isChordLine(strLine, intLang) Then
-                For Each strWord As String In strLine.Split(New Char() {" "c, ChrW(9)}, StringSplitOptions.RemoveEmptyEntries)
-                    If MusicKey.isChord(strWord, intLang) Then
-                        Dim intLen As Integer
-                        Dim intStart As Integer = strWord.Length - strWord.TrimStart("("c, "["c, "{"c).Length
-                        Dim intNote As Integer = MusicKey.readNote(strWord, intStart, intLang, intLen)
-                        Dim keyC As New MusicKey
-                        keyC.setKeyCol("C")
-                        Dim strKey As String = keyC.noteName(intNote)
-                        Dim strRest As String = strWord.Substring(intStart + intLen)
-                        If strRest.StartsWith("m") And Not strRest.StartsWith("maj") Then strKey &= "m"
-                        Return keyC.chgFlat(strKey)
-                    End If
-                Next
-            End If
-        Next
-        Return ""
-    End Function
 
     ' Line numbers (from 0) of the chord lines of rtb.
     Private Function chordLineNumbers(ByVal rtb As RichTextBox, ByVal intLang As Integer) As Collection

@@ -7,7 +7,6 @@ Public Class MusicKey
     ''' <summary>Chord names: 0 English (A to G), 1 German (H for B, B for Bb), 2 Do Re Mi.</summary>
     Public Const langEnglish As Integer = 0
     Public Const langGerman As Integer = 1
-    Public Const langSolfege As Integer = 2
 
     Private Shared ReadOnly sharpNames()() As String = {
         New String() {"C", "C#", "D", "D#", "E", "F", "F#", "G", "G#", "A", "A#", "B"},
@@ -58,16 +57,6 @@ Public Class MusicKey
         End Set
     End Property
 
-    ''' <summary>True when chords are spelled with flats.</summary>
-    Public Property Flat As Boolean
-        Get
-            Return pFlat
-        End Get
-        Set(value As Boolean)
-            pFlat = value
-        End Set
-    End Property
-
     Public Property keyEuro As Integer
         Get
             Return pkeyEuro
@@ -78,14 +67,11 @@ Public Class MusicKey
     End Property
 
     ''' <summary>The twelve note names (1 = C) that transposed chords are spelled with.</summary>
-    Public Property KeyCol As Collection
+    Public ReadOnly Property KeyCol As Collection
         Get
             If pKeyCol Is Nothing Then setKeyCol(pTransposeKey)
             Return pKeyCol
         End Get
-        Set(value As Collection)
-            pKeyCol = value
-        End Set
     End Property
 
     ''' <summary>
@@ -118,7 +104,7 @@ Public Class MusicKey
         setKeyCol(pTransposeKey)
     End Sub
 
-    ''' <summary>Sets Flat as the key strKey is usually written.</summary>
+    ''' <summary>Spells chords with flats or sharps as the key strKey is usually written.</summary>
     Public Sub setflat(ByVal strKey As String)
         Dim intNote As Integer = keyNote(strKey)
         If intNote < 0 Then Exit Sub
@@ -148,7 +134,7 @@ Public Class MusicKey
     End Function
 
     ''' <summary>
-    ''' Sets Flat for strKey and fills KeyCol with the note names for it in the names keyEuro asks.
+    ''' Sets flats or sharps for strKey and fills KeyCol with the note names for it in the names keyEuro asks.
     ''' </summary>
     Public Sub setKeyCol(ByVal strKey As String)
         setflat(strKey)

@@ -11,12 +11,6 @@ Public Class PMPro
         llURL.Text = strURL
     End Sub
 
-    Public ReadOnly Property URL As String
-        Get
-            Return pURL
-        End Get
-    End Property
-
     Private Sub PMPro_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         OpenPage()
     End Sub

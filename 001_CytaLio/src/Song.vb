@@ -14,7 +14,6 @@ Public Class Song
     Private pNotes As String = ""
     Private pAudioPath As String = ""
     Private pTempo As Integer = 0
-    Private pFirstLine As String = ""
     Private pSongFile As String = ""
     Private pLyricsFile As String = ""
     Private pLyrics As String = ""
@@ -127,15 +126,6 @@ Public Class Song
         End Get
         Set(value As Integer)
             pTempo = value
-        End Set
-    End Property
-
-    Public Property FirstLine As String
-        Get
-            Return pFirstLine
-        End Get
-        Set(value As String)
-            pFirstLine = value
         End Set
     End Property
 

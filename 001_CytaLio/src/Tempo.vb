@@ -20,28 +20,6 @@ Public Class Tempo
         If pTempo > 0 Then tmrBeat.Interval = Math.Max(1, CInt(30000 / pTempo))
     End Sub
 
-    Public ReadOnly Property TempoValue As Integer
-        Get
-            Return pTempo
-        End Get
-    End Property
-
-    Public ReadOnly Property IntroSecs As Integer
-        Get
-            Return pIntroSecs
-        End Get
-    End Property
-
-    ''' <summary>
-    ''' Milliseconds from one beat to the next; 0 when there is no tempo.
-    ''' </summary>
-    Public ReadOnly Property BeatInterval As Integer
-        Get
-            If pTempo <= 0 Then Return 0
-            Return CInt(60000 / pTempo)
-        End Get
-    End Property
-
     ''' <summary>
     ''' Beats of the count-in: 120 a minute for 4 seconds gives 8. 0 means it beats until closed.
     ''' </summary>
@@ -49,21 +27,6 @@ Public Class Tempo
         Get
             If pTempo <= 0 Or pIntroSecs <= 0 Then Return 0
             Return Math.Max(1, CInt(Math.Floor(pIntroSecs * pTempo / 60.0)))
-        End Get
-    End Property
-
-    ''' <summary>
-    ''' Beats shown since the beat last started.
-    ''' </summary>
-    Public ReadOnly Property Beats As Integer
-        Get
-            Return pBeats
-        End Get
-    End Property
-
-    Public ReadOnly Property Beating As Boolean
-        Get
-            Return tmrBeat.Enabled
         End Get
     End Property
 

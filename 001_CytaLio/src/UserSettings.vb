@@ -9,13 +9,10 @@ Public Class UserSettings
     Private pDataFolder As String = ""
     Private pUserGuid As String = ""
 
-    Public Property Username As String
+    Public ReadOnly Property Username As String
         Get
             Return pUsername
         End Get
-        Set(value As String)
-            pUsername = value
-        End Set
     End Property
 
     Public Property UserLanguage As String
@@ -30,25 +27,19 @@ Public Class UserSettings
     ''' <summary>
     ''' The folder of the library database, pictures and audio.
     ''' </summary>
-    Public Property DataFolder As String
+    Public ReadOnly Property DataFolder As String
         Get
             Return pDataFolder
         End Get
-        Set(value As String)
-            pDataFolder = value
-        End Set
     End Property
 
     ''' <summary>
     ''' Identifies this user in the library's UserTable; made once and kept.
     ''' </summary>
-    Public Property UserGuid As String
+    Public ReadOnly Property UserGuid As String
         Get
             Return pUserGuid
         End Get
-        Set(value As String)
-            pUserGuid = value
-        End Set
     End Property
 
     Public Sub Saveusername(ByVal newUsername As String)
@@ -80,13 +71,6 @@ Public Class UserSettings
             My.Computer.Registry.SetValue(userAppSetting, "UserGuid", pUserGuid)
         End If
         loadFullScreen()
-    End Sub
-
-    Public Sub Save()
-        My.Computer.Registry.SetValue(userAppSetting, "Username", pUsername)
-        My.Computer.Registry.SetValue(userAppSetting, "UserLanguage", pUserLanguage)
-        My.Computer.Registry.SetValue(userAppSetting, "DataFolder", pDataFolder)
-        My.Computer.Registry.SetValue(userAppSetting, "UserGuid", pUserGuid)
     End Sub
 
 #Region "Song display"

@@ -94,14 +94,10 @@ Namespace GdPicture14
             Return Run(Sub() GetImage(imageID).Save(LocalPath(filePath), ImageFormat.Png))
         End Function
 
-        Public Function SaveAsJPEG(ByVal imageID As Integer, ByVal filePath As String, Optional ByVal quality As Integer = 75) As GdPictureStatus
+        Public Function SaveAsJPEG(ByVal imageID As Integer, ByVal filePath As String) As GdPictureStatus
             Return Run(Sub()
                            Using flat As Bitmap = Flatten(GetImage(imageID))
-                               Dim enc As ImageCodecInfo = Array.Find(ImageCodecInfo.GetImageEncoders(), Function(c) c.FormatID = ImageFormat.Jpeg.Guid)
-                               Using ps As New EncoderParameters(1)
-                                   ps.Param(0) = New EncoderParameter(Encoder.Quality, CLng(Math.Max(1, Math.Min(100, quality))))
-                                   flat.Save(LocalPath(filePath), enc, ps)
-                               End Using
+                               flat.Save(LocalPath(filePath), ImageFormat.Jpeg)
                            End Using
                        End Sub)
         End Function

@@ -7,16 +7,14 @@ Imports WMPLib
 Namespace AxWMPLib
 
     ''' <summary>
-    ''' The data of KeyUpEvent: the key code and the shift state (1 Shift, 2 Ctrl, 4 Alt).
+    ''' The data of KeyUpEvent: the key code.
     ''' </summary>
     Public Class _WMPOCXEvents_KeyUpEvent
         Inherits EventArgs
         Public nKeyCode As Short
-        Public nShiftState As Short
 
-        Public Sub New(ByVal nKeyCode As Short, ByVal nShiftState As Short)
+        Public Sub New(ByVal nKeyCode As Short)
             Me.nKeyCode = nKeyCode
-            Me.nShiftState = nShiftState
         End Sub
     End Class
 
@@ -113,11 +111,7 @@ Namespace AxWMPLib
 
         Protected Overrides Sub OnKeyUp(e As KeyEventArgs)
             MyBase.OnKeyUp(e)
-            Dim shiftState As Short = 0
-            If e.Shift Then shiftState = shiftState Or 1S
-            If e.Control Then shiftState = shiftState Or 2S
-            If e.Alt Then shiftState = shiftState Or 4S
-            RaiseEvent KeyUpEvent(Me, New _WMPOCXEvents_KeyUpEvent(CShort(e.KeyCode), shiftState))
+            RaiseEvent KeyUpEvent(Me, New _WMPOCXEvents_KeyUpEvent(CShort(e.KeyCode)))
         End Sub
 
         Protected Overrides Sub OnMouseClick(e As MouseEventArgs)

@@ -26,7 +26,6 @@ Namespace WMPLib
     ''' </summary>
     Public Interface IWMPSettings
         Property volume As Integer
-        Property autoStart As Boolean
     End Interface
 
     ''' <summary>
@@ -48,7 +47,6 @@ Namespace WMPLib
         Private pURL As String = ""
         Private pState As WMPPlayState = WMPPlayState.wmppsUndefined
         Private pVolume As Integer = 50
-        Private pAutoStart As Boolean = True
         Private pPosition As Double = 0
 
         Public Event StateChanged()
@@ -62,10 +60,8 @@ Namespace WMPLib
                 pPosition = 0
                 If pURL = "" Then
                     SetState(WMPPlayState.wmppsUndefined)
-                ElseIf pAutoStart Then
-                    SetState(WMPPlayState.wmppsPlaying)
                 Else
-                    SetState(WMPPlayState.wmppsReady)
+                    SetState(WMPPlayState.wmppsPlaying)
                 End If
             End Set
         End Property
@@ -84,15 +80,6 @@ Namespace WMPLib
                 ' The real player keeps the volume within 0 to 100.
                 pVolume = Math.Max(0, Math.Min(100, value))
                 RaiseEvent StateChanged()
-            End Set
-        End Property
-
-        Public Property autoStart As Boolean Implements IWMPSettings.autoStart
-            Get
-                Return pAutoStart
-            End Get
-            Set(value As Boolean)
-                pAutoStart = value
             End Set
         End Property
 
