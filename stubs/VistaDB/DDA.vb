@@ -172,7 +172,7 @@ Namespace VistaDB.DDA
                         cols.Add(DdaColumn.Quote(o.Name))
                         If o Is c Then
                             vals.Add(CStr(c.Seed - 1))
-                        ElseIf o.Type = VistaDBType.Char OrElse o.Type = VistaDBType.NText OrElse o.Type = VistaDBType.NVarChar Then
+                        ElseIf o.Type = VistaDBType.NVarChar Then
                             vals.Add("''")
                         Else
                             vals.Add("0")

@@ -15,9 +15,6 @@ Namespace VistaDB.Provider
         Private pconstring As String = ""
         Private pinner As SqliteConnection
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(connectionString As String)
             pconstring = connectionString
         End Sub
@@ -119,40 +116,8 @@ Namespace VistaDB.Provider
         End Function
 
         Protected Overrides Function BeginDbTransaction(isolationLevel As IsolationLevel) As DbTransaction
-            Return New VistaDBTransaction(Me, Inner.BeginTransaction())
+            Throw New NotSupportedException("BeginTransaction")
         End Function
-    End Class
-
-    Public Class VistaDBTransaction
-        Inherits DbTransaction
-
-        Private pconn As VistaDBConnection
-        Private pinner As SqliteTransaction
-
-        Friend Sub New(conn As VistaDBConnection, inner As SqliteTransaction)
-            pconn = conn
-            pinner = inner
-        End Sub
-
-        Protected Overrides ReadOnly Property DbConnection As DbConnection
-            Get
-                Return pconn
-            End Get
-        End Property
-
-        Public Overrides ReadOnly Property IsolationLevel As IsolationLevel
-            Get
-                Return pinner.IsolationLevel
-            End Get
-        End Property
-
-        Public Overrides Sub Commit()
-            pinner.Commit()
-        End Sub
-
-        Public Overrides Sub Rollback()
-            pinner.Rollback()
-        End Sub
     End Class
 
     Public Class VistaDBCommand
@@ -312,6 +277,7 @@ Namespace VistaDB.Provider
 
         Private pname As String = ""
         Private ptype As VistaDBType = VistaDBType.NVarChar
+        Private pdbType As DbType = DbType.String
         Private pvalue As Object
         Private pdirection As ParameterDirection = ParameterDirection.Input
         Private psize As Integer
@@ -344,29 +310,18 @@ Namespace VistaDB.Provider
             End Set
         End Property
 
-        Public Property VistaDBType As VistaDBType
-            Get
-                Return ptype
-            End Get
-            Set(value As VistaDBType)
-                ptype = value
-                ptyped = True
-            End Set
-        End Property
-
+        ''' <summary>Kept, not used: a value's type comes from Parameters.Add(name, type).</summary>
         Public Overrides Property DbType As DbType
             Get
-                Return ToDbType(ptype)
+                Return pdbType
             End Get
             Set(value As DbType)
-                ptype = FromDbType(value)
-                ptyped = True
+                pdbType = value
             End Set
         End Property
 
         Public Overrides Sub ResetDbType()
-            ptype = VistaDBType.NVarChar
-            ptyped = False
+            pdbType = DbType.String
         End Sub
 
         ''' <summary>The value as the engine holds it: converted to the parameter's type when one was
@@ -746,52 +701,13 @@ Namespace VistaDB.Provider
         End Function
     End Class
 
-    ''' <summary>Fills and updates DataSets through VistaDBCommands.</summary>
+    ''' <summary>Fills DataTables through a VistaDBCommand.</summary>
     Public Class VistaDBDataAdapter
         Inherits DbDataAdapter
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(selectCommand As VistaDBCommand)
-            Me.SelectCommand = selectCommand
+            MyBase.SelectCommand = selectCommand
         End Sub
-
-        Public Shadows Property SelectCommand As VistaDBCommand
-            Get
-                Return DirectCast(MyBase.SelectCommand, VistaDBCommand)
-            End Get
-            Set(value As VistaDBCommand)
-                MyBase.SelectCommand = value
-            End Set
-        End Property
-
-        Public Shadows Property InsertCommand As VistaDBCommand
-            Get
-                Return DirectCast(MyBase.InsertCommand, VistaDBCommand)
-            End Get
-            Set(value As VistaDBCommand)
-                MyBase.InsertCommand = value
-            End Set
-        End Property
-
-        Public Shadows Property UpdateCommand As VistaDBCommand
-            Get
-                Return DirectCast(MyBase.UpdateCommand, VistaDBCommand)
-            End Get
-            Set(value As VistaDBCommand)
-                MyBase.UpdateCommand = value
-            End Set
-        End Property
-
-        Public Shadows Property DeleteCommand As VistaDBCommand
-            Get
-                Return DirectCast(MyBase.DeleteCommand, VistaDBCommand)
-            End Get
-            Set(value As VistaDBCommand)
-                MyBase.DeleteCommand = value
-            End Set
-        End Property
     End Class
 
 End Namespace

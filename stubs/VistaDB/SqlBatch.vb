@@ -51,7 +51,6 @@ Namespace VistaDB.Provider
             Friend Kind As NodeKind
             Friend Tokens As List(Of Tok)
             Friend Var As String
-            Friend Vars As New List(Of String)
             Friend Exprs As New List(Of List(Of Tok))
             Friend Body As New List(Of Node)
             Friend ElseBody As List(Of Node)
@@ -121,25 +120,13 @@ Namespace VistaDB.Provider
                         i += 1
                     End While
                     Continue While
-                ElseIf c = "/"c AndAlso i + 1 < s.Length AndAlso s(i + 1) = "*"c Then
-                    Dim e As Integer = s.IndexOf("*/", i + 2, StringComparison.Ordinal)
-                    i = If(e < 0, s.Length, e + 2)
-                    Continue While
                 End If
                 Dim kind As TokKind
-                If (c = "N"c OrElse c = "n"c) AndAlso i + 1 < s.Length AndAlso s(i + 1) = "'"c Then
-                    ' N'text' is 'text' to SQLite.
-                    start = i + 1
-                    i = EndOfQuoted(s, i + 1, "'"c)
-                    kind = TokKind.Str
-                ElseIf c = "'"c Then
+                If c = "'"c Then
                     i = EndOfQuoted(s, i, "'"c)
                     kind = TokKind.Str
                 ElseIf c = "["c Then
                     i = EndOfQuoted(s, i, "]"c)
-                    kind = TokKind.Ident
-                ElseIf c = """"c Then
-                    i = EndOfQuoted(s, i, """"c)
                     kind = TokKind.Ident
                 ElseIf c = "@"c Then
                     i += 1
@@ -154,7 +141,7 @@ Namespace VistaDB.Provider
                     kind = TokKind.Word
                 Else
                     Dim two As String = If(i + 1 < s.Length, s.Substring(i, 2), "")
-                    i += If(two = "<=" OrElse two = ">=" OrElse two = "<>" OrElse two = "!=" OrElse two = "||" OrElse two = "==", 2, 1)
+                    i += If(two = "<>", 2, 1)
                     kind = TokKind.Punct
                 End If
                 toks.Add(New Tok With {.Kind = kind, .Text = s.Substring(start, i - start), .Start = start})
@@ -244,15 +231,7 @@ Namespace VistaDB.Provider
                 Case "DECLARE"
                     Dim n As New Node With {.Kind = NodeKind.[Declare], .Var = Peek(1).Text}
                     If Peek(1).Kind <> TokKind.Var Then Throw SyntaxError("A variable name is expected after DECLARE.")
-                    ppos += 2
-                    If Peek(0).Upper = "AS" Then ppos += 1
-                    ppos += 1
-                    If Peek(0).Text = "(" Then
-                        While ppos < ptoks.Count AndAlso Peek(0).Text <> ")"
-                            ppos += 1
-                        End While
-                        ppos += 1
-                    End If
+                    ppos += 3
                     If Peek(0).Text = "=" Then
                         ppos += 1
                         n.Tokens = ReadUntil(True)
@@ -267,21 +246,14 @@ Namespace VistaDB.Provider
                     End If
                 Case "SELECT"
                     If Peek(1).Kind = TokKind.Var AndAlso Peek(2).Text = "=" Then
-                        Dim n As New Node With {.Kind = NodeKind.SelectAssign}
-                        ppos += 1
-                        Do
-                            If Peek(0).Kind <> TokKind.Var OrElse Peek(1).Text <> "=" Then Throw SyntaxError("@variable = expression expected in SELECT.")
-                            n.Vars.Add(Peek(0).Text)
-                            ppos += 2
-                            n.Exprs.Add(ReadExpression())
-                            If Peek(0).Text <> "," Then Exit Do
-                            ppos += 1
-                        Loop
+                        Dim n As New Node With {.Kind = NodeKind.SelectAssign, .Var = Peek(1).Text}
+                        ppos += 3
+                        n.Exprs.Add(ReadExpression())
                         n.Tokens = ReadUntil(True)
                         Return n
                     End If
                 Case "ALTER"
-                    If Peek(1).Upper = "PROCEDURE" OrElse Peek(1).Upper = "PROC" Then
+                    If Peek(1).Upper = "PROCEDURE" Then
                         Dim n As New Node With {.Kind = NodeKind.StoreProc, .Name = Peek(2).Text.Trim("["c, "]"c), .Text = ptext.Substring(t.Start)}
                         ppos = ptoks.Count
                         Return n
@@ -289,7 +261,6 @@ Namespace VistaDB.Provider
                     If Peek(1).Upper = "TABLE" AndAlso Peek(3).Upper = "ADD" Then
                         Dim n As New Node With {.Kind = NodeKind.AlterAdd, .Name = Peek(2).Text}
                         ppos += 4
-                        If Peek(0).Upper = "COLUMN" Then ppos += 1
                         Dim part As New List(Of Tok)
                         Dim depth As Integer = 0
                         For Each c As Tok In ReadUntil(False)
@@ -325,12 +296,11 @@ Namespace VistaDB.Provider
             Loop
         End Function
 
-        ''' <summary>Tokens up to ';', END or ELSE outside brackets and CASE; with atStatement, also
-        ''' up to the first word that starts a statement.</summary>
+        ''' <summary>Tokens up to ';', END or ELSE outside brackets; with atStatement, also up to
+        ''' the first word that starts a statement.</summary>
         Private Function ReadUntil(atStatement As Boolean) As List(Of Tok)
             Dim result As New List(Of Tok)
             Dim depth As Integer = 0
-            Dim caseDepth As Integer = 0
             While ppos < ptoks.Count
                 Dim t As Tok = ptoks(ppos)
                 If t.Kind = TokKind.Punct Then
@@ -339,13 +309,9 @@ Namespace VistaDB.Provider
                     If t.Text = ";" AndAlso depth <= 0 Then Exit While
                 ElseIf t.Kind = TokKind.Word AndAlso depth <= 0 Then
                     Dim u As String = t.Upper
-                    If u = "CASE" Then
-                        caseDepth += 1
-                    ElseIf u = "END" AndAlso caseDepth > 0 Then
-                        caseDepth -= 1
-                    ElseIf caseDepth = 0 AndAlso (u = "END" OrElse u = "ELSE") Then
+                    If u = "END" OrElse u = "ELSE" Then
                         Exit While
-                    ElseIf caseDepth = 0 AndAlso atStatement AndAlso result.Count > 0 AndAlso StartWords.Contains(u) Then
+                    ElseIf atStatement AndAlso result.Count > 0 AndAlso StartWords.Contains(u) Then
                         Exit While
                     End If
                 End If
@@ -355,7 +321,7 @@ Namespace VistaDB.Provider
             Return result
         End Function
 
-        ''' <summary>An expression in a SELECT list: up to ',' or FROM outside brackets.</summary>
+        ''' <summary>The expression of SELECT @v = expression: up to FROM outside brackets.</summary>
         Private Function ReadExpression() As List(Of Tok)
             Dim result As New List(Of Tok)
             Dim depth As Integer = 0
@@ -363,7 +329,7 @@ Namespace VistaDB.Provider
                 Dim t As Tok = ptoks(ppos)
                 If t.Text = "(" Then depth += 1
                 If t.Text = ")" Then depth -= 1
-                If depth <= 0 AndAlso (t.Text = "," OrElse t.Text = ";" OrElse StartWords.Contains(t.Upper) OrElse
+                If depth <= 0 AndAlso (t.Text = ";" OrElse StartWords.Contains(t.Upper) OrElse
                                        t.Upper = "FROM" OrElse t.Upper = "WHERE" OrElse t.Upper = "ORDER" OrElse t.Upper = "GROUP") Then Exit While
                 result.Add(t)
                 ppos += 1
@@ -390,16 +356,10 @@ Namespace VistaDB.Provider
                 Case NodeKind.SetVar
                     pvars(VistaDBParameterCollection.Bare(n.Var)) = Eval(n.Tokens)
                 Case NodeKind.SelectAssign
-                    ' Like T-SQL: the last row's values stay; no row leaves the variables as they were.
-                    Dim parts As New List(Of String)
-                    For Each e As List(Of Tok) In n.Exprs
-                        parts.Add(String.Join(" ", ToSql(e, Nothing)))
-                    Next
-                    Dim t As DataTable = Query("SELECT " & String.Join(", ", parts) & " " & ToSqlText(n.Tokens, Nothing), n.Exprs.Concat({n.Tokens}))
+                    ' Like T-SQL: the last row's value stays; no row leaves the variable as it was.
+                    Dim t As DataTable = Query("SELECT " & ToSqlText(n.Exprs(0), Nothing) & " " & ToSqlText(n.Tokens, Nothing), n.Exprs.Concat({n.Tokens}))
                     For Each r As DataRow In t.Rows
-                        For i As Integer = 0 To n.Vars.Count - 1
-                            pvars(VistaDBParameterCollection.Bare(n.Vars(i))) = r(i)
-                        Next
+                        pvars(VistaDBParameterCollection.Bare(n.Var)) = r(0)
                     Next
                 Case NodeKind.IfElse
                     Dim truth As Object = Eval(Wrap("CASE WHEN", n.Tokens, "THEN 1 ELSE 0 END"))
@@ -487,11 +447,11 @@ Namespace VistaDB.Provider
         Private Sub RunSql(tokens As List(Of Tok))
             Dim first As String = tokens(0).Text.ToUpperInvariant
             Dim sql As String = ToSqlText(tokens, Nothing)
-            If first = "SELECT" OrElse first = "WITH" OrElse first = "VALUES" OrElse first = "PRAGMA" Then
+            If first = "SELECT" Then
                 Results.Add(Query(sql, {tokens}))
             Else
                 Dim n As Integer = RunText(sql, Bindings({tokens}))
-                If first = "INSERT" OrElse first = "UPDATE" OrElse first = "DELETE" OrElse first = "REPLACE" Then
+                If first = "INSERT" OrElse first = "UPDATE" OrElse first = "DELETE" Then
                     RowsAffected = Math.Max(RowsAffected, 0) + n
                 End If
             End If

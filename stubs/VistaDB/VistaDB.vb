@@ -39,39 +39,14 @@ Namespace VistaDB
         End Function
     End Class
 
-    ''' <summary>SQLite names for the VistaDB types, and the DbType each one stands for.</summary>
+    ''' <summary>SQLite names for the column types the DDA creates, and parameter values as the
+    ''' engine holds them.</summary>
     Friend Module TypeMap
         Friend Function SqlName(t As VistaDBType, size As Integer) As String
             Select Case t
-                Case VistaDBType.Bit : Return "BIT"
-                Case VistaDBType.Char : Return If(size > 0, "CHAR(" & size & ")", "CHAR")
-                Case VistaDBType.DateTime : Return "DATETIME"
                 Case VistaDBType.Int : Return "INT"
-                Case VistaDBType.NText : Return "NTEXT"
                 Case VistaDBType.NVarChar : Return If(size > 0, "NVARCHAR(" & size & ")", "NVARCHAR")
                 Case Else : Return "SMALLINT"
-            End Select
-        End Function
-
-        Friend Function ToDbType(t As VistaDBType) As System.Data.DbType
-            Select Case t
-                Case VistaDBType.Bit : Return System.Data.DbType.Boolean
-                Case VistaDBType.Char : Return System.Data.DbType.StringFixedLength
-                Case VistaDBType.DateTime : Return System.Data.DbType.DateTime
-                Case VistaDBType.Int : Return System.Data.DbType.Int32
-                Case VistaDBType.SmallInt : Return System.Data.DbType.Int16
-                Case Else : Return System.Data.DbType.String
-            End Select
-        End Function
-
-        Friend Function FromDbType(t As System.Data.DbType) As VistaDBType
-            Select Case t
-                Case System.Data.DbType.Boolean : Return VistaDBType.Bit
-                Case System.Data.DbType.StringFixedLength, System.Data.DbType.AnsiStringFixedLength : Return VistaDBType.Char
-                Case System.Data.DbType.DateTime, System.Data.DbType.Date : Return VistaDBType.DateTime
-                Case System.Data.DbType.Int32, System.Data.DbType.Int64 : Return VistaDBType.Int
-                Case System.Data.DbType.Int16, System.Data.DbType.Byte : Return VistaDBType.SmallInt
-                Case Else : Return VistaDBType.NVarChar
             End Select
         End Function
 
