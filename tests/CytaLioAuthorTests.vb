@@ -78,6 +78,52 @@ Public Class CytaLioAuthorTests
         Assert.Equal(1L, CLng(Sql("select count(*) from Author where Surname = 'Smith'")))
     End Sub
 
+    ' A write the database refuses, as when it is locked or a constraint fails.
+    Private Shared Sub Refuse(change As String, table As String)
+        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & CytaLio.dbConnections.curDBase.Replace("\", "/"))
+            con.Open()
+            Dim cmd As New Mono.Data.Sqlite.SqliteCommand("create trigger refuse before " & change & " on " & table & " begin select raise(abort, 'refused'); end", con)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FailedSavesAndDeletesAreReportedAndKept()
+        Dim frm As CytaLio.AuthorMaint = OpenAuthors()
+        Refuse("update", "Songs")
+        frm.BindingNavigatorMoveNextItem.PerformClick()
+        Type(frm.tbSurname, "Smyth")
+        Using boxes As New Dialogs
+            frm.AllAuthorsBindingNavigatorSaveItem.PerformClick()
+            Assert.StartsWith("Error: ", boxes.Seen.Single)
+        End Using
+        Assert.True(frm.AllAuthorsBindingNavigatorSaveItem.Enabled)
+        Assert.Equal("John Smith & Jane Doe", Sql("select Author from Songs where SongID = 1"))
+        Sql("drop trigger refuse")
+        frm.AllAuthorsBindingNavigatorSaveItem.PerformClick()
+        Assert.Equal("John Smyth & Jane Doe", Sql("select Author from Songs where SongID = 1"))
+
+        Refuse("update", "Author")
+        Type(frm.tbForename, "Jon")
+        Using boxes As New Dialogs
+            frm.AllAuthorsBindingNavigatorSaveItem.PerformClick()
+            Assert.StartsWith("Error: ", boxes.Seen.Single)
+        End Using
+        Assert.True(frm.AllAuthorsBindingNavigatorSaveItem.Enabled)
+        Sql("drop trigger refuse")
+        frm.tsbCancel.PerformClick()
+
+        Refuse("delete", "Author")
+        frm.BindingNavigatorMovePreviousItem.PerformClick()
+        Using boxes As New Dialogs(DialogResult.Yes)
+            frm.BindingNavigatorDeleteItem.PerformClick()
+            Assert.Equal("Confirm delete: Are you sure you want to delete the author 'Jane Doe'?", boxes.Seen(0))
+            Assert.StartsWith("Error: ", boxes.Seen(1))
+        End Using
+        Assert.Equal(2, frm.AuthorBindingSource.Count)
+        Assert.Equal(2L, CLng(Sql("select count(*) from Author")))
+    End Sub
+
     <Fact>
     Public Sub CancelUndoesTheEdit()
         Dim frm As CytaLio.AuthorMaint = OpenAuthors()

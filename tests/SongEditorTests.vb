@@ -54,6 +54,18 @@ Public Class SongEditorTests
         Assert.StartsWith("love, grace", rtb.Text)
         Assert.Equal(6, rtb.SelectionStart)
         Assert.Equal("grace", rtb.SelectedText)
+
+        ' A selection that is not the term stays; a match right after a replacement is found.
+        rtb.Text = "Hallelujah"
+        frmFind.txtSearchTerm.Text = "l"
+        frmFind.txtReplacementText.Text = "L"
+        rtb.Select(0, 2)
+        frmFind.btnReplace.PerformClick()
+        Assert.Equal("Hallelujah", rtb.Text)
+        Assert.Equal(2, rtb.SelectionStart)
+        frmFind.btnReplace.PerformClick()
+        Assert.Equal("HaLlelujah", rtb.Text)
+        Assert.Equal(3, rtb.SelectionStart)
     End Sub
 
     <Fact>
@@ -74,5 +86,15 @@ Public Class SongEditorTests
         Assert.Empty(dlg.Seen)
         Assert.Contains("G  Am  G", editor.mySong.DisplayText)
         Assert.Equal("Grace, love, God's love" & vbLf & "love that will pardon", TestDb.Scalar(dbConnections.curDBase, "Select LyricsFile from Songs"))
+
+        ' Only the text changes, not the markup around it (\par), and text the markup escapes matches.
+        frmFind.txtSearchTerm.Text = "par"
+        frmFind.txtReplacementText.Text = "é"
+        frmFind.btnReplaceAll.PerformClick()
+        Assert.Equal({"G  Am  G", "Grace, grace, God's grace", "D  G", "grace that will édon"}, editor.pnlChords.rtbSong.Lines)
+        frmFind.txtSearchTerm.Text = "é"
+        frmFind.txtReplacementText.Text = "par"
+        frmFind.btnReplaceAll.PerformClick()
+        Assert.Equal("grace that will pardon", editor.pnlChords.rtbSong.Lines(3))
     End Sub
 End Class

@@ -46,17 +46,22 @@ Public Class AuthorMaint
                                     CType(curSongs(i), Song).Author = Replace(prevAuthor, strOrigAuthor, strNewAuthor)
                                 Next
                             Catch ex As Exception
+                                Throw
                             End Try
                             ' Reset the baseline so a second save without moving on compares
-                            ' against the name just written.
+                            ' against the name just written. A failed update of the songs keeps the
+                            ' old baseline, so the next save tries them again.
                             strOrigAuthor = strNewAuthor
                         End Using
                     End If
                 End If
             Catch ex As Exception
-
+                ' The save failed: say so and keep Save enabled, so the change can be saved again.
+                MessageBox.Show(ex.Message, getLangMessage("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                setEditButtons(True)
+                Exit Sub
             End Try
-            ' Cleared even when the update failed, because the inner Try swallows the error.
+            ' Cleared only once the save went through.
             mbAdd = False
         Catch
 
@@ -184,7 +189,9 @@ Public Class AuthorMaint
                 End If
             End If
         Catch ex As Exception
-
+            ' The delete failed: the author comes back into the list and the user is told.
+            VeldaRaDataSet.Author.RejectChanges()
+            MessageBox.Show(ex.Message, getLangMessage("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class

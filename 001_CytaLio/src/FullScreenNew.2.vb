@@ -201,8 +201,8 @@ Partial Public Class FullScreenNew
 
         Dim intWidth As Integer
         Dim intHeight As Integer
-        Dim pos_x As Integer = System.Windows.Forms.Cursor.Position.X
-        Dim pos_y As Integer = System.Windows.Forms.Cursor.Position.Y
+        Dim pos_x As Integer = Me.PointToClient(System.Windows.Forms.Cursor.Position).X
+        Dim pos_y As Integer = Me.PointToClient(System.Windows.Forms.Cursor.Position).Y
         ' The cursor is left unchanged while the form is escaping.
         If mbEscaping = False Then
 
@@ -228,7 +228,7 @@ Partial Public Class FullScreenNew
                 End If
 
                 ' The hand cursor marks the outer 10% band on each side.
-                If (pos_x < (intWidth * 0.1) Or pos_x > (intWidth * 0.9) Or pos_y < (Me.Height * 0.1) Or pos_y > (Me.Height * 0.9)) = True Then
+                If (pos_x < (intWidth * 0.1) Or pos_x > (intWidth * 0.9) Or pos_y < (intHeight * 0.1) Or pos_y > (intHeight * 0.9)) = True Then
                     Me.Cursor = Cursors.Hand
                 Else
                     Me.Cursor = Cursors.Default

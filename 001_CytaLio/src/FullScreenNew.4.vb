@@ -202,7 +202,9 @@ Partial Public Class FullScreenNew
             lbPlaylist.Enabled = True
 
         Catch ex As Exception
-
+            ' A failed load says why and leaves the list usable again.
+            lbPlaylist.Enabled = True
+            MsgBox(ex.Message, vbExclamation, LanguageStrings.getLangMessage("Error"))
         End Try
         btnPL.Focus()
     End Sub

@@ -161,6 +161,7 @@ Partial Public Class FullScreenNew
         If DR = Windows.Forms.DialogResult.OK Then
             rtbNotes.Text = curPLSong.PLNotes
         End If
+        frmEPLNotes.Dispose()
     End Sub
 
     Private Sub DisplayNotes()
@@ -315,7 +316,9 @@ Partial Public Class FullScreenNew
         Next iLast
 
         ' Wipes what was drawn straight onto the form around the removed viewers.
-        Me.CreateGraphics.Clear(BackColor)
+        Using gr As System.Drawing.Graphics = Me.CreateGraphics
+            gr.Clear(BackColor)
+        End Using
 
     End Sub
 
@@ -338,6 +341,7 @@ Partial Public Class FullScreenNew
         ' repaint.
         Dim gr As System.Drawing.Graphics = Me.CreateGraphics
         gr.DrawLine(Pens.Black, i, 0, i, Me.Height)
+        gr.Dispose()
     End Sub
 
     Private Sub setPictureBoxes()

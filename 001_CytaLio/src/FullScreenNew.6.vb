@@ -232,10 +232,10 @@ Partial Public Class FullScreenNew
             Else
                 locwidth = Me.Width
             End If
-            ' Cursor.Position is in screen coordinates but is compared with the form size. The
-            ' zones line up only while the form sits at the screen origin.
-            locX = Cursor.Position.X
-            locY = Cursor.Position.Y
+            ' Cursor.Position is in screen coordinates: it is taken relative to the form, so the
+            ' zones line up wherever the form sits, on any screen.
+            locX = Me.PointToClient(Cursor.Position).X
+            locY = Me.PointToClient(Cursor.Position).Y
 
             ' The top-left corner always escapes. Any other click is swallowed once while mbaction
             ' is set, and the flag is then cleared.

@@ -134,14 +134,15 @@ Public Class frmReplace
                     Dim frmEditor As SongEditor = activeParent
                     Select Case frmEditor.strCurrentNodeName
                         Case "nodeLyrics"
-                            ' Any non-empty selection is overwritten, whether or not it equals the
-                            ' search term. The search for the next match then runs from the new
-                            ' SelectionStart.
-                            If Not frmEditor.pnlLyrics.rtbLyrics.SelectedText.Length = 0 Then
+                            ' Only a selection that is the search term is overwritten. The search for
+                            ' the next match then runs from the caret after the replacement, or from
+                            ' one past the selection's start when nothing was replaced.
+                            foundAt = 2
+                            If Not frmEditor.pnlLyrics.rtbLyrics.SelectedText.Length = 0 AndAlso StrComp(frmEditor.pnlLyrics.rtbLyrics.SelectedText, txtSearchTerm.Text, vbCompareMethod) = 0 Then
                                 frmEditor.pnlLyrics.rtbLyrics.SelectedText = txtReplacementText.Text
+                                foundAt = 1
                             End If
-                            foundAt = frmEditor.pnlLyrics.rtbLyrics.SelectionStart
-                            foundAt = foundAt + 2
+                            foundAt = foundAt + frmEditor.pnlLyrics.rtbLyrics.SelectionStart
                             foundAt = InStr(foundAt, frmEditor.pnlLyrics.rtbLyrics.Text, txtSearchTerm.Text, vbCompareMethod)
                             If foundAt = Nothing Then
                                 MessageBox.Show("String: '" & txtSearchTerm.Text.ToString & "' not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -153,11 +154,12 @@ Public Class frmReplace
                                 Exit Select
                             End If
                         Case "nodeChords"
-                            If Not frmEditor.pnlChords.rtbSong.SelectedText.Length = 0 Then
+                            foundAt = 2
+                            If Not frmEditor.pnlChords.rtbSong.SelectedText.Length = 0 AndAlso StrComp(frmEditor.pnlChords.rtbSong.SelectedText, txtSearchTerm.Text, vbCompareMethod) = 0 Then
                                 frmEditor.pnlChords.rtbSong.SelectedText = txtReplacementText.Text
+                                foundAt = 1
                             End If
-                            foundAt = frmEditor.pnlChords.rtbSong.SelectionStart
-                            foundAt = foundAt + 2
+                            foundAt = foundAt + frmEditor.pnlChords.rtbSong.SelectionStart
                             foundAt = InStr(foundAt, frmEditor.pnlChords.rtbSong.Text, txtSearchTerm.Text, vbCompareMethod)
                             If foundAt = Nothing Then
                                 MessageBox.Show("String: '" & txtSearchTerm.Text.ToString & "' not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -184,10 +186,17 @@ Public Class frmReplace
                         Case "nodeLyrics"
                             Dim startLocation As Integer = frmEditor.pnlLyrics.rtbLyrics.SelectionStart
                             Dim selectLength As Integer = frmEditor.pnlLyrics.rtbLyrics.SelectionLength
-                            ' This replaces within the Rtf markup, not within Text. The compare is
-                            ' always binary, whatever Match Case says. Both terms are trimmed, and
-                            ' start 1 with count -1 replaces every occurrence.
-                            frmEditor.pnlLyrics.rtbLyrics.Rtf = Replace(frmEditor.pnlLyrics.rtbLyrics.Rtf, Trim(txtSearchTerm.Text), Trim(txtReplacementText.Text), 1, -1, vbBinaryCompare)
+                            ' This replaces within Text, one match at a time through the selection,
+                            ' so the Rtf markup and its formatting stay. The compare is always
+                            ' binary, whatever Match Case says. Both terms are trimmed, and the
+                            ' search goes on after each replacement until no match is left.
+                            Dim strFind As String = Trim(txtSearchTerm.Text)
+                            Dim pos As Integer = If(strFind = "", 0, InStr(frmEditor.pnlLyrics.rtbLyrics.Text, strFind, vbBinaryCompare))
+                            Do While pos > 0
+                                frmEditor.pnlLyrics.rtbLyrics.Select(pos - 1, strFind.Length)
+                                frmEditor.pnlLyrics.rtbLyrics.SelectedText = Trim(txtReplacementText.Text)
+                                pos = InStr(pos + Trim(txtReplacementText.Text).Length, frmEditor.pnlLyrics.rtbLyrics.Text, strFind, vbBinaryCompare)
+                            Loop
                             ' The old offsets are restored as plain numbers. Once a replacement
                             ' changes the text's length, they may cover different text.
                             frmEditor.pnlLyrics.rtbLyrics.SelectionStart = startLocation
@@ -197,7 +206,13 @@ Public Class frmReplace
                         Case "nodeChords"
                             Dim startLocation As Integer = frmEditor.pnlChords.rtbSong.SelectionStart
                             Dim selectLength As Integer = frmEditor.pnlChords.rtbSong.SelectionLength
-                            frmEditor.pnlChords.rtbSong.Rtf = Replace(frmEditor.pnlChords.rtbSong.Rtf, Trim(txtSearchTerm.Text), Trim(txtReplacementText.Text), 1, -1, vbBinaryCompare)
+                            Dim strFind As String = Trim(txtSearchTerm.Text)
+                            Dim pos As Integer = If(strFind = "", 0, InStr(frmEditor.pnlChords.rtbSong.Text, strFind, vbBinaryCompare))
+                            Do While pos > 0
+                                frmEditor.pnlChords.rtbSong.Select(pos - 1, strFind.Length)
+                                frmEditor.pnlChords.rtbSong.SelectedText = Trim(txtReplacementText.Text)
+                                pos = InStr(pos + Trim(txtReplacementText.Text).Length, frmEditor.pnlChords.rtbSong.Text, strFind, vbBinaryCompare)
+                            Loop
                             frmEditor.pnlChords.rtbSong.SelectionStart = startLocation
                             frmEditor.pnlChords.rtbSong.SelectionLength = selectLength
                             frmEditor.pnlChords.rtbSong.Focus()
