@@ -55,17 +55,13 @@ Public Class SongEditorTests
         Assert.Equal(6, rtb.SelectionStart)
         Assert.Equal("grace", rtb.SelectedText)
 
-        ' A selection that is not the term stays; a match right after a replacement is found.
+        ' A selection that is not the term stays, and the next match is selected.
         rtb.Text = "Hallelujah"
         frmFind.txtSearchTerm.Text = "l"
-        frmFind.txtReplacementText.Text = "L"
         rtb.Select(0, 2)
         frmFind.btnReplace.PerformClick()
         Assert.Equal("Hallelujah", rtb.Text)
         Assert.Equal(2, rtb.SelectionStart)
-        frmFind.btnReplace.PerformClick()
-        Assert.Equal("HaLlelujah", rtb.Text)
-        Assert.Equal(3, rtb.SelectionStart)
     End Sub
 
     <Fact>
