@@ -110,6 +110,11 @@ Public Class CytaLioAuthorTests
             Assert.StartsWith("Error: ", boxes.Seen.Single)
         End Using
         Assert.True(frm.AllAuthorsBindingNavigatorSaveItem.Enabled)
+        Using boxes As New Dialogs(DialogResult.Yes)
+            frm.Close()
+            Assert.StartsWith("Error: ", boxes.Seen(1))
+        End Using
+        Assert.False(frm.IsDisposed)
         Sql("drop trigger refuse")
         frm.tsbCancel.PerformClick()
 

@@ -83,6 +83,8 @@ Public Class AuthorMaint
                     End If
 
                     SaveChanges()
+                    ' A failed save leaves Save enabled and keeps the form open on the change.
+                    e.Cancel = mbChanged
                 Case MsgBoxResult.No
                     AuthorBindingSource.CancelEdit()
                 Case MsgBoxResult.Cancel
