@@ -64,6 +64,21 @@ Public Class PmlinkControlsTests
     End Sub
 
     <Fact>
+    Public Sub FindSong_TabChangeRefiltersAfterTheAdvancedBoxesAreCleared()
+        Using f As New pmlink.FindSong(SongSet())
+            f.Show()
+            f.tball.Text = "newton"
+            f.TabControl1.SelectedIndex = 1
+            Assert.Null(f.lbList.DataSource)
+            f.tbTitle.Text = "grace"
+            f.tbTitle.Text = ""
+            f.TabControl1.SelectedIndex = 0
+            Assert.Equal(1, f.lbList.Items.Count)
+            Assert.Equal("John Newton; Grace", f.lblDetails.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CtlList_RaisesSelectionOnlyWithAnEntryAndCancelFromItsButton()
         Dim c As New pmlink.ctlList
         Dim selected As Integer = 0, cancelled As Integer = 0
