@@ -152,6 +152,38 @@ Public Class ImagectlTests
     End Sub
 
     <Fact>
+    Public Sub ShowingAnotherImage_ReleasesThePreviousAndReleasedHandlesAreZero()
+        Dim ctl = NewCtl(1), imaging As New GdPictureImaging, p = HalfBlack()
+        Dim shows As Action() = {Sub() ctl.displaySingleImage(p), Sub() ctl.displayMaxImage(p), Sub() ctl.resizeLinkIcon(16, p),
+            Sub() ctl.DisplaySinglePicImageDocked(p, 0, Color.Black, Color.White), Sub() ctl.displayPicImageFromFile(p, 0, Color.Black, Color.White, True),
+            Sub() ctl.displayPicImage(p, 0, Color.Black, Color.White, True)}
+        For Each show In shows
+            ctl.displaySingleImage(p)
+            Dim old = ctl.ctl_CurrentImage
+            show()
+            Assert.Equal(0, imaging.GetWidth(old))
+        Next
+        ctl.getImagename(p, pDir, "x.png", ".png")
+        Assert.Equal(0, ctl.ctl_CurrentImage)
+        ctl.displaySingleImage(p)
+        ctl.clearImage()
+        Assert.Equal(0, ctl.ctl_CurrentImage)
+    End Sub
+
+    <Fact>
+    Public Sub Pdf_PageThatCannotBeSelected_LeavesNoImage()
+        Dim p = Path.Combine(pDir, "one.pdf")
+        File.WriteAllBytes(p, MakePdf("Amazing Grace"))
+        Dim ctl = NewCtl(1)
+        ctl.openPDF(p)
+        Assert.NotEqual(0, ctl.ImagefromPDFPage(72, False, 0, 1))
+        Assert.Equal(0, ctl.ImagefromPDFPage(72, False, 0, 2))
+        ctl.displaySingleImage(HalfBlack())
+        ctl.RenderDisplayfromPDF(72, True, 0, 2)
+        Assert.Equal(0, ctl.ctl_CurrentImage)
+    End Sub
+
+    <Fact>
     Public Sub ImgRotate_QuarterTurnsOnly()
         Dim ctl = NewCtl(1)
         ctl.displaySingleImage(HalfBlack())

@@ -238,6 +238,7 @@ Public Class imagectl
     Public Sub resizeLinkIcon(ByVal intMax As Integer, ByVal strFilepath As String)
         pImagePath = strFilepath
         ppb.BorderStyle = BorderStyle.None
+        releaseImage()
         p_CurrentImage = oGdPictureImaging.CreateGdPictureImageFromFile(strFilepath)
         If p_CurrentImage <> 0 Then
 
@@ -379,6 +380,7 @@ Public Class imagectl
         If p_CurrentImage <> 0 Then
             Try
                 oGdPictureImaging.ReleaseGdPictureImage(p_CurrentImage)
+                p_CurrentImage = 0
             Catch ex As Exception
 
             End Try
@@ -637,7 +639,7 @@ Public Class imagectl
         If p_CurrentImage <> 0 Then
 
             oGdPictureImaging.ReleaseGdPictureImage(p_CurrentImage)
-
+            p_CurrentImage = 0
         End If
         Dim myStatus As GdPicture11.GdPictureStatus
 
@@ -748,6 +750,7 @@ Public Class imagectl
 
             If p_CurrentImage <> 0 Then
                 oGdPictureImaging.ReleaseGdPictureImage(p_CurrentImage)
+                p_CurrentImage = 0
             End If
         Catch ex As Exception
 
@@ -756,6 +759,7 @@ Public Class imagectl
     Public Function getImagename(ByVal strfilepath As String, ByVal strPicFolder As String, ByVal strfilename As String, ByVal strext As String) As String
         ' An empty result means the file could not be loaded or an exception stopped the save.
         getImagename = ""
+        releaseImage()
         p_CurrentImage = oGdPictureImaging.CreateGdPictureImageFromFile(strfilepath)
 
         Try
@@ -833,9 +837,10 @@ Public Class imagectl
                 End Select
 
                 oGdPictureImaging.ReleaseGdPictureImage(p_CurrentImage)
+                p_CurrentImage = 0
             End If
         Catch ex As Exception
-
+            releaseImage()
         End Try
     End Function
     Public Sub savePNG(ByVal imgPath As String)
@@ -866,6 +871,7 @@ Public Class imagectl
     Public Sub displaySingleImage(ByVal imgPath As String)
         pImagePath = imgPath
         ppb.BorderStyle = BorderStyle.None
+        releaseImage()
         p_CurrentImage = oGdPictureImaging.CreateGdPictureImageFromFile(imgPath)
         If p_CurrentImage <> 0 Then
             ppb.DisplayFromGdPictureImage(p_CurrentImage)
@@ -875,6 +881,7 @@ Public Class imagectl
     Public Sub DisplaySinglePicImageDocked(ByVal imgPath As String, ByVal intThreshold As Integer, ByVal tcolor As Color, ByVal bColor As Color)
         pImagePath = imgPath
         ppb.BorderStyle = BorderStyle.None
+        releaseImage()
         p_CurrentImage = oGdPictureImaging.CreateGdPictureImageFromFile(imgPath)
         If p_CurrentImage <> 0 Then
 
@@ -920,6 +927,7 @@ Public Class imagectl
         ppb.BorderStyle = BorderStyle.None
         ' The viewer first shows the file directly. p_CurrentImage is then replaced by a separate
         ' loaded copy that is recoloured and shown next.
+        releaseImage()
         p_CurrentImage = ppb.DisplayFromFile(imgPath)
         p_CurrentImage = oGdPictureImaging.CreateGdPictureImageFromFile(imgPath)
 
@@ -957,6 +965,7 @@ Public Class imagectl
     Public Sub displayPicImage(ByVal imgPath As String, ByVal intThreshold As Integer, ByVal tcolor As Color, ByVal bColor As Color, ByVal viewfit As Boolean)
         pImagePath = imgPath
         ppb.BorderStyle = BorderStyle.None
+        releaseImage()
         p_CurrentImage = oGdPictureImaging.CreateGdPictureImageFromFile(imgPath)
         ' Sizing runs before recolouring, so it uses the image as loaded.
         setWidthbyImage(viewfit)
@@ -992,6 +1001,7 @@ Public Class imagectl
     Public Sub displayMaxImage(ByVal imgPath As String)
         pImagePath = imgPath
         ppb.BorderStyle = BorderStyle.None
+        releaseImage()
         p_CurrentImage = oGdPictureImaging.CreateGdPictureImageFromFile(imgPath)
         If p_CurrentImage <> 0 Then
             ppb.DisplayFromGdPictureImage(p_CurrentImage)
