@@ -318,7 +318,7 @@ Public Class dbConClass
                     ' both tables are altered below. Any other count starts the upgrade.
                     If mintcnt <> 2 Then
                         Dim efolder As String = pcurPath & "\backups"
-                        Dim fdbase As String = pcurPath & "\PM5jubaldb.vdb5"
+                        Dim fdbase As String = pcurdBase
                         Dim mybackup As String
                         Try
                             If Not My.Computer.FileSystem.DirectoryExists(efolder) Then
@@ -331,7 +331,7 @@ Public Class dbConClass
                             ' AllDialogs shows the standard Windows copy progress and error
                             ' dialogs. Errors from the backup are swallowed, so the schema change
                             ' below still runs without a backup.
-                            FileIO.FileSystem.CopyFile(pcurPath & "\PM5jubaldb.vdb5", mybackup & "\PM5jubaldb.vdb5", FileIO.UIOption.AllDialogs)
+                            FileIO.FileSystem.CopyFile(fdbase, mybackup & "\" & pcurdBaseName, FileIO.UIOption.AllDialogs)
                         Catch ex As Exception
 
                         End Try
@@ -585,6 +585,7 @@ Public Class dbConClass
         Catch ex As Exception
             bretval = False
         End Try
+        vdbddba.Dispose()
 
         Return bretval
     End Function
@@ -757,10 +758,10 @@ Public Class dbConClass
 
     ''' <summary>
     ''' Stores the user's part for one song, inserting a row or updating the existing one. It does
-    ''' nothing when UserTable was not found or created.
+    ''' nothing when UserSongParts was not found or created.
     ''' </summary>
     Public Sub saveUserSongPart(intSongID As Integer, intPartID As Integer, intUserID As Integer)
-        If mbUserTableExists Then
+        If mbUserSongPartsExists Then
             Dim ccmd As New VistaDBCommand
             Using mconn As New VistaDBConnection(pconstring)
                 mconn.Open()
@@ -776,7 +777,7 @@ Public Class dbConClass
                         .ExecuteNonQuery()
                     End With
                 Catch ex As Exception
-
+                    mberrormessage = ex.Message
                 End Try
                 mconn.Close()
             End Using
@@ -785,10 +786,10 @@ Public Class dbConClass
     End Sub
 
     ''' <summary>
-    ''' Sets the user's default part in userTable. It runs only when UserSongParts exists.
+    ''' Sets the user's default part in userTable. It runs only when UserTable exists.
     ''' </summary>
     Public Sub saveUserPart(intPartID As Integer, intUserID As Integer)
-        If mbUserSongPartsExists Then
+        If mbUserTableExists Then
             Dim ccmd As New VistaDBCommand
             Using mconn As New VistaDBConnection(pconstring)
                 mconn.Open()
@@ -801,7 +802,7 @@ Public Class dbConClass
                         .ExecuteNonQuery()
                     End With
                 Catch ex As Exception
-
+                    mberrormessage = ex.Message
                 End Try
                 mconn.Close()
             End Using
