@@ -59,61 +59,63 @@ Public Class TextToPictureBox
     Private Sub calcfsize()
         Dim MaxFontSize As Single = MaxSize
         Try
-            Using imagebit As Bitmap = CType((New Bitmap(pbwidth, pbheight, PixelFormat)), Bitmap), g As Graphics = System.Drawing.Graphics.FromImage(imagebit)
-                Dim fontD As Font
-                Dim fSize As SizeF
-                Dim endLine As Integer
-                Dim startpos As Integer = 1
-                Dim slineno As Integer = 0
-                Dim posp2 As Integer
-                Do Until startpos = 0
-                    'work out start of page
-                    startpos = InStr(startpos, rtfbox.Text, "<Page Break>", 1)
-                    If startpos = 0 Then
-                        endLine = rtfbox.Lines.Length - 1
-                    Else
-                        endLine = rtfbox.GetLineFromCharIndex(startpos) - 1
-                        ' Skips the 12-character marker so the next search finds the following break.
-                        startpos = startpos + ("<page break>".Length)
-                    End If
-                    With Me
-                        'get start & end from rtfbox
-                        rtfbox.SelectionStart = rtfbox.GetFirstCharIndexFromLine(slineno)
-                        posp2 = rtfbox.GetFirstCharIndexFromLine(endLine) + rtfbox.Lines(endLine).Length
-                        rtfbox.SelectionLength = posp2 - rtfbox.SelectionStart
-                        .Text = rtfbox.SelectedText
+            Dim imagebit = CType((New Bitmap(pbwidth, pbheight, PixelFormat)), Bitmap)
+            Dim g As Graphics = System.Drawing.Graphics.FromImage(imagebit)
+            Dim fontD As Font
+            Dim fSize As SizeF
+            Dim endLine As Integer
+            Dim startpos As Integer = 1
+            Dim slineno As Integer = 0
+            Dim posp2 As Integer
+            Do Until startpos = 0
+                'work out start of page
+                startpos = InStr(startpos, rtfbox.Text, "<Page Break>", 1)
+                If startpos = 0 Then
+                    endLine = rtfbox.Lines.Length - 1
+                Else
+                    endLine = rtfbox.GetLineFromCharIndex(startpos) - 1
+                    ' Skips the 12-character marker so the next search finds the following break.
+                    startpos = startpos + ("<page break>".Length)
+                End If
+                With Me
+                    'get start & end from rtfbox
+                    rtfbox.SelectionStart = rtfbox.GetFirstCharIndexFromLine(slineno)
+                    posp2 = rtfbox.GetFirstCharIndexFromLine(endLine) + rtfbox.Lines(endLine).Length
+                    rtfbox.SelectionLength = posp2 - rtfbox.SelectionStart
+                    .Text = rtfbox.SelectedText
 
+                    fontD = New Font(ffam, .MaxSize, fstyle, GraphicsUnit.World)
+                    fSize = g.MeasureString(.Text, fontD, .LayoutSizeF, .StringFormat)
+                    ' The allowance is width minus 2 plus the border. For example, 800 wide with
+                    ' BorderSize 4 allows 802.
+                    Do Until fSize.Width <= pbwidth - 2 + .BorderSize
+                        ' If no size above zero fits, the Font constructor throws. The empty Catch
+                        ' then ends the pass with MaxSize as far as it had shrunk.
+                        .MaxSize -= 1
+                        fontD.Dispose()
                         fontD = New Font(ffam, .MaxSize, fstyle, GraphicsUnit.World)
                         fSize = g.MeasureString(.Text, fontD, .LayoutSizeF, .StringFormat)
-                        ' The allowance is width minus 2 plus the border. For example, 800 wide with
-                        ' BorderSize 4 allows 802.
-                        Do Until fSize.Width <= pbwidth - 2 + .BorderSize
-                            ' If no size above zero fits, the Font constructor throws. The empty Catch
-                            ' then ends the pass with MaxSize as far as it had shrunk.
-                            .MaxSize -= 1
-                            fontD.Dispose()
-                            fontD = New Font(ffam, .MaxSize, fstyle, GraphicsUnit.World)
-                            fSize = g.MeasureString(.Text, fontD, .LayoutSizeF, .StringFormat)
-                        Loop
-                        Do Until fSize.Height <= pbheight - 2 + .BorderSize
-                            .MaxSize -= 1
-                            fontD.Dispose()
-                            fontD = New Font(ffam, .MaxSize, fstyle, GraphicsUnit.World)
-                            fSize = g.MeasureString(.Text, fontD, .LayoutSizeF, .StringFormat)
-                        Loop
+                    Loop
+                    Do Until fSize.Height <= pbheight - 2 + .BorderSize
+                        .MaxSize -= 1
                         fontD.Dispose()
-                        ' Keeps the running minimum. A page that fits at a larger size is reset so the
-                        ' next page starts from the smallest size found so far.
-                        If .MaxSize < MaxFontSize Then
-                            MaxFontSize = .MaxSize
-                        Else
-                            .MaxSize = MaxFontSize
-                        End If
-                    End With
-                    ' The next page starts on the line after the marker.
-                    slineno = endLine + 2
-                Loop
-            End Using
+                        fontD = New Font(ffam, .MaxSize, fstyle, GraphicsUnit.World)
+                        fSize = g.MeasureString(.Text, fontD, .LayoutSizeF, .StringFormat)
+                    Loop
+                    fontD.Dispose()
+                    ' Keeps the running minimum. A page that fits at a larger size is reset so the
+                    ' next page starts from the smallest size found so far.
+                    If .MaxSize < MaxFontSize Then
+                        MaxFontSize = .MaxSize
+                    Else
+                        .MaxSize = MaxFontSize
+                    End If
+                End With
+                ' The next page starts on the line after the marker.
+                slineno = endLine + 2
+            Loop
+            g.Dispose
+            imagebit.Dispose()
         Catch
         End Try
     End Sub
@@ -191,14 +193,14 @@ Public Class TextToPictureBox
                     Else
                         fontD = New Font(ffam, .MaxSize, fstyle, GraphicsUnit.World)
                     End If
-                    Using textBrush As New SolidBrush(.foreColor)
-                        g.DrawString(rtfbox.Lines(PageLine), _
-                                    fontD, _
-                                    textBrush, _
-                                    .X, _
-                                    .Y _
-                                )
-                    End Using
+                    Dim textBrush As New SolidBrush(.foreColor)
+                    g.DrawString(rtfbox.Lines(PageLine), _
+                                fontD, _
+                                textBrush, _
+                                .X, _
+                                .Y _
+                            )
+                    textBrush.Dispose()
                     ' Rounding at each step drops fractions. For example, 10 lines at 30.4 reach
                     ' 310, not 314.
                     Me.Y = CInt(Me.Y + lhsize)
