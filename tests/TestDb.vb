@@ -1,7 +1,7 @@
 Imports VistaDB.Provider
 
 ''' <summary>
-''' Makes library databases for tests from the shipped schema file (001_CytaLio/src/PM5jubaldb.sql),
+''' Makes library databases for tests from the shipped schema file (CytaLio/PM5jubaldb.sql),
 ''' each in its own data folder under the temp folder.
 ''' </summary>
 Friend Module TestDb
@@ -10,7 +10,7 @@ Friend Module TestDb
     Friend Function SchemaFile() As String
         Dim d As IO.DirectoryInfo = New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
         While d IsNot Nothing
-            Dim f As String = IO.Path.Combine(d.FullName, "001_CytaLio", "src", "PM5jubaldb.sql")
+            Dim f As String = IO.Path.Combine(d.FullName, "CytaLio", "PM5jubaldb.sql")
             If IO.File.Exists(f) Then Return f
             d = d.Parent
         End While
