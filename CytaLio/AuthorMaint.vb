@@ -157,7 +157,7 @@ Public Class AuthorMaint
         mbAdd = False
     End Sub
 
-    Private Sub AllAuthorsBindingSource_PositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AuthorBindingSource.PositionChanged
+    Private Sub AuthorBindingSource_PositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AuthorBindingSource.PositionChanged
         ' Capture the name as loaded for the new current row. SaveChanges compares against it to
         ' detect a rename. Read from the row: under Mono the boxes still show the previous row here,
         ' and while the list fills there may be no current row yet.
