@@ -6,8 +6,6 @@ Public Class AuthorMaint
 
     Private Sub SaveChanges()
         Try
-            Dim prevAuthor As String
-
             ' Constraints are switched off at load and on closing, and only enforced while saving.
             VeldaRaDataSet.EnforceConstraints = True   ' turn constraint checking back on
             Me.ValidateChildren()   ' pushes every bound box to its row; Validate alone does nothing under Mono
@@ -42,8 +40,7 @@ Public Class AuthorMaint
                                 ' keeps songs already in memory in step with the database, and it
                                 ' is skipped if the update threw.
                                 For i As Integer = 1 To curSongs.Count
-                                    prevAuthor = CType(curSongs(i), Song).Author
-                                    CType(curSongs(i), Song).Author = Replace(prevAuthor, strOrigAuthor, strNewAuthor)
+                                    CType(curSongs(i), Song).Author = Replace(CType(curSongs(i), Song).Author, strOrigAuthor, strNewAuthor)
                                 Next
                             Catch ex As Exception
                                 Throw
