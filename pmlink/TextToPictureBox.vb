@@ -69,7 +69,7 @@ Public Class TextToPictureBox
             Dim posp2 As Integer
             Do Until startpos = 0
                 'work out start of page
-                startpos = InStr(startpos, rtfbox.Text, "<Page Break>", 1)
+                startpos = InStr(startpos, rtfbox.Text, "<Page Break>", CompareMethod.Text)
                 If startpos = 0 Then
                     endLine = rtfbox.Lines.Length - 1
                 Else
@@ -129,7 +129,7 @@ Public Class TextToPictureBox
         Dim startpos As Integer = 1
         Try
             For pageIndex As Integer = 1 To PageNo
-                startpos = InStr(startpos, rtfbox.Text, "<Page Break>", 1)
+                startpos = InStr(startpos, rtfbox.Text, "<Page Break>", CompareMethod.Text)
                 If startpos = 0 Then
                     endLine = rtfbox.Lines.Length - 1
                     Exit For

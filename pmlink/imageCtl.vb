@@ -876,7 +876,7 @@ Public Class imagectl
         If p_CurrentImage <> 0 Then
             ppb.DisplayFromGdPictureImage(p_CurrentImage)
         End If
-        pdispType = 1
+        pdispType = FType.musicdisplay
     End Sub
     Public Sub DisplaySinglePicImageDocked(ByVal imgPath As String, ByVal intThreshold As Integer, ByVal tcolor As Color, ByVal bColor As Color)
         pImagePath = imgPath
@@ -919,7 +919,7 @@ Public Class imagectl
         End If
         ' Zoom-to-fit runs even when the file failed to load.
         ppb.SetZoomFitViewer()
-        pdispType = 1
+        pdispType = FType.musicdisplay
 
     End Sub
     Public Sub displayPicImageFromFile(ByVal imgPath As String, ByVal intThreshold As Integer, ByVal tcolor As Color, ByVal bColor As Color, ByVal viewfit As Boolean)
@@ -958,7 +958,7 @@ Public Class imagectl
             phRes = oGdPictureImaging.GetHorizontalResolution(p_CurrentImage)
             pvRes = oGdPictureImaging.GetVerticalResolution(p_CurrentImage)
         End If
-        pdispType = 1
+        pdispType = FType.musicdisplay
 
     End Sub
 
@@ -995,7 +995,7 @@ Public Class imagectl
             phRes = oGdPictureImaging.GetHorizontalResolution(p_CurrentImage)
             pvRes = oGdPictureImaging.GetVerticalResolution(p_CurrentImage)
         End If
-        pdispType = 1
+        pdispType = FType.musicdisplay
 
     End Sub
     Public Sub displayMaxImage(ByVal imgPath As String)
@@ -1006,13 +1006,13 @@ Public Class imagectl
         If p_CurrentImage <> 0 Then
             ppb.DisplayFromGdPictureImage(p_CurrentImage)
         End If
-        pdispType = 1
+        pdispType = FType.musicdisplay
     End Sub
     Public Sub displayfromExternalImage(ByVal intImage As Integer)
         ' The external handle replaces p_CurrentImage without releasing the previous one.
         p_CurrentImage = intImage
         ppb.DisplayFromGdPictureImage(p_CurrentImage)
-        pdispType = 1
+        pdispType = FType.musicdisplay
     End Sub
     Public Sub displayfromExternalImageColours(ByVal intImage As Integer, ByVal intThreshold As Integer, ByVal tcolor As Color, ByVal bColor As Color)
         ' The given handle is adopted and recoloured in place. The caller's image itself is
@@ -1035,7 +1035,7 @@ Public Class imagectl
 
         End Try
         ppb.DisplayFromGdPictureImage(p_CurrentImage)
-        pdispType = 1
+        pdispType = FType.musicdisplay
     End Sub
 
     Public Sub imgRotate(ByVal intAngle As Integer)
