@@ -590,8 +590,7 @@ Partial Public Class FullScreenNew
 
     Private Sub lblClock_Click(sender As Object, e As EventArgs) Handles lblClock.Click
         ' Behaves like pressing T, so a set gCanvas or a close in progress still blocks it.
-        Dim f As New KeyEventArgs(Keys.T)
-        FullScreen_KeyDown(Me, f)
+        FullScreen_KeyDown(Me, New KeyEventArgs(Keys.T))
     End Sub
 
     Private Sub tbTitles_KeyPress(sender As Object, e As KeyPressEventArgs) Handles tbtitles.KeyPress

@@ -241,9 +241,7 @@ Partial Public Class FullScreenNew
             ' is set, and the flag is then cleared.
             If locX < locwidth * 0.1 And locY < Me.Height * 0.1 Then
                 mbaction = False
-                Dim key_eventargs As KeyEventArgs
-                key_eventargs = New KeyEventArgs(Keys.Escape)
-                FullScreen_KeyDown(sender, key_eventargs)
+                FullScreen_KeyDown(sender, New KeyEventArgs(Keys.Escape))
                 Exit Sub
             Else
                 If mbaction = True Then
@@ -258,9 +256,7 @@ Partial Public Class FullScreenNew
                 ' the band checks.
                 Select Case True
                     Case locX < locwidth * 0.1 And locY < Me.Height * 0.1
-                        Dim key_eventargs As KeyEventArgs
-                        key_eventargs = New KeyEventArgs(Keys.Escape)
-                        FullScreen_KeyDown(sender, key_eventargs)
+                        FullScreen_KeyDown(sender, New KeyEventArgs(Keys.Escape))
                     Case locX < locwidth * 0.1 And locY > Me.Height * 0.9
                         ' The menu is raised 146 px above the bottom edge only when the form is
                         ' tall enough. Otherwise it keeps its current Top.
@@ -270,21 +266,13 @@ Partial Public Class FullScreenNew
 
                         msOnScreen.Visible = True
                     Case locX < locwidth * 0.1
-                        Dim key_eventargs As KeyEventArgs
-                        key_eventargs = New KeyEventArgs(Keys.Up)
-                        FullScreen_KeyDown(sender, key_eventargs)
+                        FullScreen_KeyDown(sender, New KeyEventArgs(Keys.Up))
                     Case locX > locwidth * 0.9 And locX < locwidth
-                        Dim key_eventargs As KeyEventArgs
-                        key_eventargs = New KeyEventArgs(Keys.Down)
-                        FullScreen_KeyDown(sender, key_eventargs)
+                        FullScreen_KeyDown(sender, New KeyEventArgs(Keys.Down))
                     Case locY < Me.Height * 0.1
-                        Dim key_eventargs As KeyEventArgs
-                        key_eventargs = New KeyEventArgs(Keys.Left)
-                        FullScreen_KeyDown(sender, key_eventargs)
+                        FullScreen_KeyDown(sender, New KeyEventArgs(Keys.Left))
                     Case locY > Me.Height * 0.9
-                        Dim key_eventargs As KeyEventArgs
-                        key_eventargs = New KeyEventArgs(Keys.Right)
-                        FullScreen_KeyDown(sender, key_eventargs)
+                        FullScreen_KeyDown(sender, New KeyEventArgs(Keys.Right))
 
                     Case Else
                         msOnScreen.Visible = False
@@ -325,8 +313,7 @@ Partial Public Class FullScreenNew
                 ' are replaced with transposed text, and all other lines keep their formatting.
                 .SelectionStart = .GetFirstCharIndexFromLine(CInt(mySong.ChordLines(i).ToString))
                 .SelectionLength = .Lines(CInt(mySong.ChordLines(i).ToString)).Length
-                Dim b As String = .SelectedText
-                .SelectedText = GlobalVar.TransposedChordLine(b, mySong.SongKey, mySong.sLanguage)
+                .SelectedText = GlobalVar.TransposedChordLine(.SelectedText, mySong.SongKey, mySong.sLanguage)
             End With
         Next
         rtbhidden.Rtf = rtbtrans.Rtf
@@ -525,22 +512,16 @@ Partial Public Class FullScreenNew
     End Sub
 
     Private Sub tsmEscape_Click(ByVal sender As Object, e As System.EventArgs) Handles tsmEscape.Click
-        Dim key_eventargs As KeyEventArgs
-        key_eventargs = New KeyEventArgs(Keys.Escape)
-        FullScreen_KeyDown(sender, key_eventargs)
+        FullScreen_KeyDown(sender, New KeyEventArgs(Keys.Escape))
     End Sub
 
     Private Sub tsmplus_Click(ByVal sender As Object, e As System.EventArgs) Handles tsmplus.Click
-        Dim key_eventargs As KeyEventArgs
         ' Menu commands reuse the keyboard handler by sending a synthetic key.
-        key_eventargs = New KeyEventArgs(Keys.Add)
-        FullScreen_KeyDown(sender, key_eventargs)
+        FullScreen_KeyDown(sender, New KeyEventArgs(Keys.Add))
     End Sub
 
     Private Sub tsmminus_Click(ByVal sender As Object, e As System.EventArgs) Handles tsmminus.Click
-        Dim key_eventargs As KeyEventArgs
-        key_eventargs = New KeyEventArgs(Keys.Subtract)
-        FullScreen_KeyDown(sender, key_eventargs)
+        FullScreen_KeyDown(sender, New KeyEventArgs(Keys.Subtract))
 
     End Sub
 
@@ -550,13 +531,10 @@ Partial Public Class FullScreenNew
             Case 1, 2, 4, 19, 65, 173, 174, 175, 178, 250
                 Exit Sub
             Case Else
-                Dim key_eventargs As KeyEventArgs
-
-                key_eventargs = New KeyEventArgs(CType(e.nKeyCode, Keys))
                 ' While mbkeydown is set, one key-up is dropped and the flag is cleared. This
                 ' keeps a key from being handled twice.
                 If mbkeydown = False Then
-                    FullScreen_KeyDown(sender, key_eventargs)
+                    FullScreen_KeyDown(sender, New KeyEventArgs(CType(e.nKeyCode, Keys)))
                 Else
                     mbkeydown = False
                 End If

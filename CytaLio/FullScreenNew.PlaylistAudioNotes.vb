@@ -652,8 +652,7 @@ Partial Public Class FullScreenNew
         If saved Then
             ' The cached song and mySong are both updated, so the next display of this song shows
             ' the saved notes.
-            Dim intSongID As String = mySong.SongID.ToString()
-            CType(curSongs.Item(intSongID), Song).Notes = rtbNotes.Text.ToString()
+            CType(curSongs.Item(mySong.SongID.ToString()), Song).Notes = rtbNotes.Text.ToString()
             mySong.Notes = rtbNotes.Text.ToString
             EditNotes(False)
         End If
