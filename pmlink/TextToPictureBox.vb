@@ -59,7 +59,7 @@ Public Class TextToPictureBox
     Private Sub calcfsize()
         Dim MaxFontSize As Single = MaxSize
         Try
-            Dim imagebit = CType((New Bitmap(pbwidth, pbheight, PixelFormat)), Bitmap)
+            Dim imagebit = New Bitmap(pbwidth, pbheight, PixelFormat)
             Dim g As Graphics = System.Drawing.Graphics.FromImage(imagebit)
             Dim fontD As Font
             Dim fSize As SizeF
@@ -150,7 +150,7 @@ Public Class TextToPictureBox
                 Dim posp2 As Integer = rtfbox.GetFirstCharIndexFromLine(endLine) + rtfbox.Lines(endLine).Length
                 rtfbox.SelectionLength = posp2 - rtfbox.SelectionStart
                 .Text = rtfbox.SelectedText
-                Dim imagebit = CType((New Bitmap(.PictureBox.Width - 2, .PictureBox.Height - 2, .PixelFormat)), Bitmap)
+                Dim imagebit = New Bitmap(.PictureBox.Width - 2, .PictureBox.Height - 2, .PixelFormat)
                 .PictureBox.ZoomMode = ViewerZoomMode.ZoomMode100
                 .PictureBox.IgnoreDocumentResolution = True
                 Dim g As Graphics = Graphics.FromImage(imagebit)
@@ -167,7 +167,7 @@ Public Class TextToPictureBox
                     ' Under Option Compare Text this check ignores case. AndAlso reads the last
                     ' item only when the collection is not empty. Skipping lines past the last
                     ' entry works only if the entries are in ascending order.
-                    If rtfbox.Lines(PageLine).ToString <> "<page break>" And chlines.Count > 0 AndAlso PageLine <= CType(chlines.Item(chlines.Count), Integer) Then
+                    If rtfbox.Lines(PageLine) <> "<page break>" And chlines.Count > 0 AndAlso PageLine <= CType(chlines.Item(chlines.Count), Integer) Then
                         For tpline = 1 To chlines.Count
                             If PageLine = CType(chlines.Item(tpline), Integer) Then
                                 ischord = True
