@@ -257,7 +257,7 @@ Public Module GlobalVar
             If strInfo <> "" And strLine.Trim = strInfo Then Continue For
             lstLines.Add(strLine.TrimEnd)
         Next
-        Return String.Join(vbLf, lstLines).Trim(ChrW(10), ChrW(13))
+        Return String.Join(vbLf, lstLines).Trim(ControlChars.Lf, ControlChars.Cr)
     End Function
 
     ''' <summary>

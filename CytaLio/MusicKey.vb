@@ -236,7 +236,7 @@ Public Class MusicKey
     Public Shared Function isChordLine(ByVal strLine As String, ByVal intLang As Integer) As Boolean
         If strLine Is Nothing Then Return False
         Dim intChords As Integer = 0
-        For Each strWord As String In strLine.Split(New Char() {" "c, ChrW(9), ChrW(160)}, StringSplitOptions.RemoveEmptyEntries)
+        For Each strWord As String In strLine.Split(New Char() {" "c, ControlChars.Tab, ChrW(160)}, StringSplitOptions.RemoveEmptyEntries)
             If isChord(strWord, intLang) Then
                 intChords += 1
             ElseIf Not rxSymbol.IsMatch(strWord) Then

@@ -26,7 +26,7 @@ Namespace ExtendedRichTextBox
         ''' ends strRtf's last paragraph.
         ''' </summary>
         Public Shared Sub dropExtraLine(ByVal rtb As RichTextBox, ByVal strRtf As String)
-            If mbMono AndAlso strRtf IsNot Nothing AndAlso rtb.Text.EndsWith(vbLf) AndAlso strRtf.TrimEnd(" "c, "}"c, ChrW(13), ChrW(10)).EndsWith("\par") Then
+            If mbMono AndAlso strRtf IsNot Nothing AndAlso rtb.Text.EndsWith(vbLf) AndAlso strRtf.TrimEnd(" "c, "}"c, ControlChars.Cr, ControlChars.Lf).EndsWith("\par") Then
                 Dim bReadOnly As Boolean = rtb.ReadOnly
                 rtb.ReadOnly = False
                 rtb.Select(rtb.TextLength - 1, 1)
