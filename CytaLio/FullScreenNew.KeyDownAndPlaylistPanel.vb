@@ -196,7 +196,7 @@ Partial Public Class FullScreenNew
                                 ' Index 0 wraps to RowCount - 2; any other index steps down by
                                 ' one. With 13 rows, 0 becomes 11.
                                 If fActive2.cbachgKey.SelectedIndex = 0 Then
-                                    fActive2.cbachgKey.SelectedIndex = CType(fActive2.cbachgKey.DropDownListView.RowCount - 2, Integer)
+                                    fActive2.cbachgKey.SelectedIndex = fActive2.cbachgKey.DropDownListView.RowCount - 2
                                 Else
                                     fActive2.cbachgKey.SelectedIndex -= 1
                                 End If

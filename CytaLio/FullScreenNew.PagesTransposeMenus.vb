@@ -327,9 +327,9 @@ Partial Public Class FullScreenNew
 
         Select Case tempint
             Case Is < -6
-                tempint = CShort(tempint + 12)
+                tempint = tempint + 12
             Case Is > 6
-                tempint = CShort(tempint - 12)
+                tempint = tempint - 12
         End Select
 
         mySong.SongKey.setTransposeKey(tempint)
@@ -337,7 +337,7 @@ Partial Public Class FullScreenNew
         ' transposeText overwrites TransValue with the single step. The wrapped total is written
         ' back on the next line, so keep these two lines in this order.
         If Not mySong.DisplayCapoChords Then transposeText(CShort(sInt)) ' capo chords keep their shapes; the capo moves
-        mySong.SongKey.TransValue = CShort(tempint)
+        mySong.SongKey.TransValue = tempint
         If mySong.DisplayCapoChords = True Then
             mySong.CapoDisplayText = rtbhidden.Rtf
             mySong.CapoKey.CurrentKey = mySong.SongKey.TransposeKey
@@ -358,9 +358,9 @@ Partial Public Class FullScreenNew
         Select Case tempint
             Case Is < -6
 
-                tempint = CShort(tempint + 12)
+                tempint = tempint + 12
             Case Is > 6
-                tempint = CShort(tempint - 12)
+                tempint = tempint - 12
         End Select
 
         mySong.SongKey.setTransposeKey(tempint)
@@ -371,7 +371,7 @@ Partial Public Class FullScreenNew
         ' PLTransVal. Transposing inside a playlist therefore leaves the song's own setting at
         ' zero.
         mySong.SongKey.TransValue = 0
-        curPLSong.PLTransVal = CShort(tempint)
+        curPLSong.PLTransVal = tempint
         ' The playlist entry is found with IndexOf. curPLSong must be in curPlaylist.SongList,
         ' because an index of -1 makes this assignment throw.
         GlobalVar.curPlaylist.SongList(GlobalVar.curPlaylist.SongList.IndexOf(curPLSong)).PLTransVal = curPLSong.PLTransVal

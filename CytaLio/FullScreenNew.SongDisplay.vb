@@ -331,7 +331,7 @@ Partial Public Class FullScreenNew
             fCtrl = Me.Controls.Item(iLast)
             If TypeOf fCtrl Is PictureBox Then
                 ' Only PictureBoxes named "dimpnl" are removed.
-                If CType(fCtrl, PictureBox).Name = "dimpnl" Then Me.Controls.Remove(fCtrl)
+                If fCtrl.Name = "dimpnl" Then Me.Controls.Remove(fCtrl)
             End If
         Next iLast
     End Sub
