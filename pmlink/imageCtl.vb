@@ -782,10 +782,9 @@ Public Class imagectl
                 End If
                 Dim playWithname As Boolean = True
                 Dim intI As Integer = 0
-                Dim strext2 As String = strext.ToLower
                 ' The extension is compared in lower case, but strext as passed is used when
                 ' building names.
-                Select Case strext2
+                Select Case strext.ToLower
                     Case ".png"
                         ' PNG files are saved under the given name, replacing any file already in
                         ' the folder.
