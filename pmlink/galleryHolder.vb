@@ -96,20 +96,20 @@ Public Class galleryHolder
 
     Public Function addNewText(ByVal strFile As String, ByVal tooltp As ToolTip) As Label
         'Declare our new Label
-        Dim newpictureBox As New Label
+        Dim newLabel As New Label
 
-        With newpictureBox
+        With newLabel
             .BackColor = Color.White
             .Cursor = Cursors.Hand
             Select Case picType
                 Case 20, 21, 22, 23
                     .Height = 40
                     .Width = 40
-                    tooltp.SetToolTip(newpictureBox, strFile)
+                    tooltp.SetToolTip(newLabel, strFile)
                 Case Else
                     .Height = 40
                     .Width = 40
-                    tooltp.SetToolTip(newpictureBox, strFile)
+                    tooltp.SetToolTip(newLabel, strFile)
             End Select
 
             .BorderStyle = BorderStyle.FixedSingle
@@ -118,8 +118,8 @@ Public Class galleryHolder
             .Tag = strFile
         End With
         'Add Label to our FlowLayoutPanel control.
-        HostPanel.Controls.Add(newpictureBox)
-        Return newpictureBox
+        HostPanel.Controls.Add(newLabel)
+        Return newLabel
     End Function
 
 End Class
