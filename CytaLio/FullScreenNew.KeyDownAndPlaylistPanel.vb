@@ -178,7 +178,7 @@ Partial Public Class FullScreenNew
                     Case Keys.Add, Keys.Oemplus
                         ' Transposing works only when SelectSong is active and intCurDisplay is 0,
                         ' the same condition under which the flat and sharp buttons are shown.
-                        If fActive.Name = "SelectSong" And intCurDisplay = 0 Then
+                        If fActive.Name = "SelectSong" And intCurDisplay = imagectl.FType.chordsdisplay Then
                             If pPlaylist Then
                                 If mySong.songGUID = curPlaylist.SongList(PLIndex).Details.songGUID Then
                                     startTrans(1)
@@ -208,7 +208,7 @@ Partial Public Class FullScreenNew
                             End If
                         End If
                     Case Keys.Subtract, Keys.OemMinus
-                        If fActive.Name = "SelectSong" And intCurDisplay = 0 Then
+                        If fActive.Name = "SelectSong" And intCurDisplay = imagectl.FType.chordsdisplay Then
                             If pPlaylist Then
                                 If mySong.songGUID = curPlaylist.SongList(PLIndex).Details.songGUID Then
                                     startTrans(-1)
@@ -389,7 +389,7 @@ Partial Public Class FullScreenNew
                             listType = 1
                         End If
                     End If
-                    If intCurDisplay > 0 Then
+                    If intCurDisplay > imagectl.FType.chordsdisplay Then
                         tsbflat.Visible = False
                         tsbSharp.Visible = False
                     Else

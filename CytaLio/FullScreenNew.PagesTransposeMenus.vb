@@ -7,7 +7,7 @@ Partial Public Class FullScreenNew
         Dim imgCont As Control
         Dim intTemp As Integer
         ' Mode 2 uses the song's ppsBoth images per screen, and every other mode uses imgToPage.
-        If intCurDisplay = 2 Then
+        If intCurDisplay = imagectl.FType.bothdisplay Then
             intTemp = mySong.ppsBoth
         Else
             intTemp = imgToPage
@@ -39,7 +39,7 @@ Partial Public Class FullScreenNew
                         ' last image, nothing is redrawn. In mode 2 only the page counter
                         ' advances, capped at mySong.Pages.
                         If intImg + intTemp > imgCount Then
-                            If intCurDisplay = 2 Then
+                            If intCurDisplay = imagectl.FType.bothdisplay Then
                                 If curPage < mySong.Pages Then curPage += 1
                                 setPageLabel(curImage)
                             End If
@@ -51,14 +51,14 @@ Partial Public Class FullScreenNew
                         ' Already on the first screen. In mode 2, the page counter still steps
                         ' back while curChordsheet is above 1.
                         If intImg - intTemp <= 0 Then
-                            If intCurDisplay = 2 AndAlso curChordsheet > 1 Then
+                            If intCurDisplay = imagectl.FType.bothdisplay AndAlso curChordsheet > 1 Then
                                 curPage -= 1
                                 setPageLabel(curImage)
                             End If
                             Exit Sub
                         End If
                         curPage -= 1
-                        If intCurDisplay = 2 Then
+                        If intCurDisplay = imagectl.FType.bothdisplay Then
                             ' Only step back while the earlier image index stays at or above the
                             ' already decremented page. Otherwise only the page counter moves, so
                             ' the chord-sheet pages of this mode can be paged through without
@@ -159,7 +159,7 @@ Partial Public Class FullScreenNew
         Dim intImagesOne As Integer
         lblCurrPage = ""
         totPg = ""
-        If intCurDisplay = 2 And mySong.ppsBoth > 0 Then
+        If intCurDisplay = imagectl.FType.bothdisplay And mySong.ppsBoth > 0 Then
 
             ' This is the ceiling of images divided by images per screen. For example, 7 images at
             ' 2 per screen gives Fix(3.5) + 1 = 4, and 8 images gives 4. In mode 2 the result is
@@ -178,7 +178,7 @@ Partial Public Class FullScreenNew
             End If
         End If
 
-        If intCurDisplay = 2 Then
+        If intCurDisplay = imagectl.FType.bothdisplay Then
             If intImagesOne > mySong.Pages Then
                 totPg = intImagesOne.ToString
             Else
@@ -191,12 +191,12 @@ Partial Public Class FullScreenNew
         lblCurrPage = curPage.ToString
         lblpaging.Visible = True
         lblpaging.BackColor = Color.Transparent
-        If intCurDisplay = 1 And GlobalVar.CurrentUser.MusicColour = False Then
+        If intCurDisplay = imagectl.FType.musicdisplay And GlobalVar.CurrentUser.MusicColour = False Then
             lblpaging.ForeColor = Color.Black
         Else
             lblpaging.ForeColor = GlobalVar.CurrentUser.userRTFColour.Textcol
         End If
-        If imgCount > 1 And intCurDisplay = 1 Then
+        If imgCount > 1 And intCurDisplay = imagectl.FType.musicdisplay Then
             btnPaging.Visible = True
         Else
             btnPaging.Visible = False

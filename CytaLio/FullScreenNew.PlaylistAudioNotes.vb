@@ -49,7 +49,7 @@ Partial Public Class FullScreenNew
                 If curSong.DisplayCapoChords = True Then
                     ' Capo chords are built only once per song, and only when curDisplay is 0. The
                     ' result is cached on the song, which is the same object held in curSongs.
-                    If curSong.CapoDisplayText Is Nothing And curSong.curDisplay = 0 Then
+                    If curSong.CapoDisplayText Is Nothing And curSong.curDisplay = imagectl.FType.chordsdisplay Then
 
                         rtbCapo.Rtf = curSong.DisplayText
                         ' An empty sheet leaves CapoDisplayText as Nothing, so the build is tried

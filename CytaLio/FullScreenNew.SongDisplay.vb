@@ -99,8 +99,8 @@ Partial Public Class FullScreenNew
             Next
             ' Images are drawn for any mode above 0 and chord sheets for any mode but 1, so 0 is
             ' chords, 1 is images and 2 is both.
-            If intCurDisplay > 0 Then DisplaySongImage(curImage, Keys.Down)
-            If intCurDisplay <> 1 Then DisplaySongChordsheet(curChordsheet, Keys.Down)
+            If intCurDisplay > imagectl.FType.chordsdisplay Then DisplaySongImage(curImage, Keys.Down)
+            If intCurDisplay <> imagectl.FType.musicdisplay Then DisplaySongChordsheet(curChordsheet, Keys.Down)
             For Each obj In Me.Controls
                 If TypeOf obj Is GdViewer Then
                     pb = CType(obj, GdViewer)
@@ -125,8 +125,8 @@ Partial Public Class FullScreenNew
                     pb.Visible = False
                 End If
             Next
-            If intCurDisplay > 0 Then DisplaySongImage(curImage, Keys.Up)
-            If intCurDisplay <> 1 Then DisplaySongChordsheet(curChordsheet, Keys.Up)
+            If intCurDisplay > imagectl.FType.chordsdisplay Then DisplaySongImage(curImage, Keys.Up)
+            If intCurDisplay <> imagectl.FType.musicdisplay Then DisplaySongChordsheet(curChordsheet, Keys.Up)
             For Each obj In Me.Controls
                 If TypeOf obj Is GdViewer Then
                     pb = CType(obj, GdViewer)
@@ -263,7 +263,7 @@ Partial Public Class FullScreenNew
         lblFocus.Text = ""
         strFretNo = ""
         intCurDisplay = mySong.curDisplay
-        If intCurDisplay > 0 Then
+        If intCurDisplay > imagectl.FType.chordsdisplay Then
             ' Song parts are loaded only while PMParts is still Nothing.
             If mySong.PMParts Is Nothing Then checkSongParts(mySong)
             mySong.Images = getSongPart(mySong, mySong.PartID)
@@ -271,7 +271,7 @@ Partial Public Class FullScreenNew
 
         ' Chord modes lay out the viewers through DisplayrtbSong, while image-only mode lays them
         ' out directly.
-        If intCurDisplay <> 1 Then
+        If intCurDisplay <> imagectl.FType.musicdisplay Then
             If mySong.DisplayCapoChords = True Then
                 ' The capo transposition value is computed before setFret uses it and before the
                 ' capo text is drawn.
@@ -360,17 +360,17 @@ Partial Public Class FullScreenNew
             Try
                 Dim tmpSong As Song = mySong
                 Select Case intCurDisplay
-                    Case 0
+                    Case imagectl.FType.chordsdisplay
                         tsmplus.Visible = True
                         tsmminus.Visible = True
                         tmpSong.UsageType = 0
                         curDisplayedSongs.Add(mySong, "0" & mySong.SongID)
-                    Case 1
+                    Case imagectl.FType.musicdisplay
                         tsmplus.Visible = False
                         tsmminus.Visible = False
                         tmpSong.UsageType = 1
                         curDisplayedSongs.Add(mySong, "1" & mySong.SongID)
-                    Case 2
+                    Case imagectl.FType.bothdisplay
                         tsmplus.Visible = True
                         tsmminus.Visible = True
                         tmpSong.UsageType = 3
@@ -387,7 +387,7 @@ Partial Public Class FullScreenNew
         curPage = 0
 
         Select Case intCurDisplay
-            Case 0
+            Case imagectl.FType.chordsdisplay
                 ' Tablet mode shows one page per screen whatever the song's pages-per-screen.
                 If mbTabletMode = True Then
                     imgToPage = 1
@@ -398,7 +398,7 @@ Partial Public Class FullScreenNew
                 ' first forward step of 3 reaches page 1.
                 curImage = 1 - imgToPage
 
-            Case 1
+            Case imagectl.FType.musicdisplay
                 If mbTabletMode = True Then
                     imgToPage = 1
                 Else
@@ -408,7 +408,7 @@ Partial Public Class FullScreenNew
                 ' Music pages get a white form background unless the user chose music colour.
                 BackColor = If(CurrentUser.MusicColour, CurrentUser.userRTFColour.BackColour, Color.White)
                 curImage = 1 - imgToPage
-            Case 2
+            Case imagectl.FType.bothdisplay
                 ' Mode 2 adds one viewer beyond the music pages to hold the chord sheet, but
                 ' curImage is based on ppsBoth, the music pages alone.
                 imgToPage = mySong.ppsBoth + 1
@@ -430,7 +430,7 @@ Partial Public Class FullScreenNew
         pcolImgCtls = New Collection
         Dim titleSpacing As Integer
 
-        If intCurDisplay > 0 Then
+        If intCurDisplay > imagectl.FType.chordsdisplay Then
             If pnlPL.Visible = True Then
                 ' For a side panel its width is reserved. In portrait playlist mode, vertical
                 ' space is reserved instead.
@@ -464,7 +464,7 @@ Partial Public Class FullScreenNew
 
         TitleHeight = 0
         ' Only chord-only mode has a title bar. Its height pushes the viewers down by TitleHeight.
-        If intCurDisplay = 0 Then
+        If intCurDisplay = imagectl.FType.chordsdisplay Then
             Dim strLabelText As String
             strLabelText = mySong.CurrentTitle
 
@@ -513,9 +513,9 @@ Partial Public Class FullScreenNew
 
                 End If
 
-                If intCurDisplay <> 1 Then
+                If intCurDisplay <> imagectl.FType.musicdisplay Then
                     If i1 - 1 < imgToPage Then
-                        If intCurDisplay < 2 Then
+                        If intCurDisplay < imagectl.FType.bothdisplay Then
                             pb.BackColor = CurrentUser.userRTFColour.BackColour
                             pImageCtl.setWidthbyChords()
                         Else
@@ -546,8 +546,8 @@ Partial Public Class FullScreenNew
 
             Next
 
-            If intCurDisplay > 0 Then DisplaySongImage(curImage, Keys.Down)
-            If intCurDisplay <> 1 Then
+            If intCurDisplay > imagectl.FType.chordsdisplay Then DisplaySongImage(curImage, Keys.Down)
+            If intCurDisplay <> imagectl.FType.musicdisplay Then
                 ' Chords are drawn here only when mbFirst is False.
                 If mbFirst = False Then
                     DisplayChords(pb)
@@ -632,12 +632,12 @@ Partial Public Class FullScreenNew
         ShowAudio()
         If CurrentUser.AutoTempo = True Then ShowTempo()
 
-        If intCurDisplay > 0 Then
+        If intCurDisplay > imagectl.FType.chordsdisplay Then
             If mySong.PMParts Is Nothing Then checkSongParts(mySong)
             mySong.Images = getSongPart(mySong, mySong.PartID)
         End If
 
-        If intCurDisplay <> 1 Then
+        If intCurDisplay <> imagectl.FType.musicdisplay Then
             ' Sharp and flat buttons are offered only when chords are shown.
             tsbflat.Visible = True
             tsbSharp.Visible = True
@@ -690,7 +690,7 @@ Partial Public Class FullScreenNew
         Dim i As Integer
         ' In mode 2 only one viewer shows chords, so chord pages move one at a time. Otherwise
         ' they move a whole screen of imgToPage pages.
-        If intCurDisplay = 2 Then
+        If intCurDisplay = imagectl.FType.bothdisplay Then
             i = 1
         Else
             i = imgToPage
@@ -706,7 +706,7 @@ Partial Public Class FullScreenNew
                         Exit Sub
                     Else
                         intImg = intImg + i
-                        If intCurDisplay < 2 And curPage < intImg Then
+                        If intCurDisplay < imagectl.FType.bothdisplay And curPage < intImg Then
                             curPage += 1
                         End If
                     End If
@@ -715,7 +715,7 @@ Partial Public Class FullScreenNew
                     If intImg - i <= 0 Then
                         Exit Sub
                     Else
-                        If intCurDisplay = 2 Then
+                        If intCurDisplay = imagectl.FType.bothdisplay Then
                             If intImg > curPage Then
                                 intImg = intImg - i
                             Else
@@ -752,7 +752,7 @@ Partial Public Class FullScreenNew
                     pImageCtl.mypb = pb
                     ' j counts viewers in Controls order, so viewer j shows page intImg + j.
                     If j < imgToPage Then
-                        If intCurDisplay < 2 Then
+                        If intCurDisplay < imagectl.FType.bothdisplay Then
                             If intImg + j <= imgCount Then
                                 pb.BorderStyle = BorderStyle.FixedSingle
 
@@ -814,7 +814,7 @@ Partial Public Class FullScreenNew
 
             Me.curChordsheet = intImg
             ' The page label is updated only in chord-only mode.
-            If intCurDisplay = 0 Then setPageLabel(curChordsheet)
+            If intCurDisplay = imagectl.FType.chordsdisplay Then setPageLabel(curChordsheet)
 
         Catch ex As Exception
 
