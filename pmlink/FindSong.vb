@@ -23,7 +23,7 @@ Public Class FindSong
     End Property
 
 #Region "filter searching"
-    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddPL.Click
+    Private Sub btnAddPL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddPL.Click
         Me.pselItem = New SelItem
         With lbList
 
@@ -34,7 +34,7 @@ Public Class FindSong
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
-    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
