@@ -74,12 +74,12 @@ Partial Public Class FullScreenNew
                     Case Keys.Left, Keys.LButton '= 37 to decrement
                         ArrowLeft()
                         Exit Sub
-                    ' KeyCode carries no modifier state, so 66 and 87 match the B and W keys with
+                    ' KeyCode carries no modifier state, so Keys.B and Keys.W match the B and W keys with
                     ' or without Shift.
-                    Case 66  'b or B key
+                    Case Keys.B  'b or B key
                         BlackScreen()
                         Exit Sub
-                    Case 87  'w or W key
+                    Case Keys.W  'w or W key
                         WhiteScreen()
                         Exit Sub
                     Case Keys.T
@@ -98,7 +98,7 @@ Partial Public Class FullScreenNew
                                     ' playState 3 is the Windows Media Player playing state. Any
                                     ' other state starts playback at the saved volume; while
                                     ' playing, the current volume is saved before pausing.
-                                    If AxWindowsMediaPlayer1.playState <> 3 Then
+                                    If AxWindowsMediaPlayer1.playState <> WMPLib.WMPPlayState.wmppsPlaying Then
                                         AxWindowsMediaPlayer1.settings.volume = CurrentUser.aVolume
                                         AxWindowsMediaPlayer1.Ctlcontrols.play()
                                     Else

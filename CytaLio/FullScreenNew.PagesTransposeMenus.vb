@@ -528,7 +528,7 @@ Partial Public Class FullScreenNew
     Private Sub AxWindowsMediaPlayer1_KeyUpEvent(ByVal sender As Object, ByVal e As AxWMPLib._WMPOCXEvents_KeyUpEvent) Handles AxWindowsMediaPlayer1.KeyUpEvent
         Select Case e.nKeyCode
             ' Key codes in this list are ignored. All others are forwarded as the same Keys value.
-            Case 1, 2, 4, 19, 65, 173, 174, 175, 178, 250
+            Case Keys.LButton, Keys.RButton, Keys.MButton, Keys.Pause, Keys.A, Keys.VolumeMute, Keys.VolumeDown, Keys.VolumeUp, Keys.MediaStop, Keys.Play
                 Exit Sub
             Case Else
                 ' While mbkeydown is set, one key-up is dropped and the flag is cleared. This
