@@ -66,7 +66,7 @@ Public Class TextToPictureBox
             Dim endLine As Integer
             Dim startpos As Integer = 1
             Dim slineno As Integer = 0
-            Dim posp2 As Integer
+            Dim endPos As Integer
             Do Until startpos = 0
                 'work out start of page
                 startpos = InStr(startpos, rtfbox.Text, "<Page Break>", CompareMethod.Text)
@@ -80,8 +80,8 @@ Public Class TextToPictureBox
                 With Me
                     'get start & end from rtfbox
                     rtfbox.SelectionStart = rtfbox.GetFirstCharIndexFromLine(slineno)
-                    posp2 = rtfbox.GetFirstCharIndexFromLine(endLine) + rtfbox.Lines(endLine).Length
-                    rtfbox.SelectionLength = posp2 - rtfbox.SelectionStart
+                    endPos = rtfbox.GetFirstCharIndexFromLine(endLine) + rtfbox.Lines(endLine).Length
+                    rtfbox.SelectionLength = endPos - rtfbox.SelectionStart
                     .Text = rtfbox.SelectedText
 
                     fontD = New Font(ffam, .MaxSize, fstyle, GraphicsUnit.World)
@@ -147,8 +147,8 @@ Public Class TextToPictureBox
                 'get start & end from rtfbox
                 rtfbox.SelectionStart = rtfbox.GetFirstCharIndexFromLine(startline)
                 ' end of last line
-                Dim posp2 As Integer = rtfbox.GetFirstCharIndexFromLine(endLine) + rtfbox.Lines(endLine).Length
-                rtfbox.SelectionLength = posp2 - rtfbox.SelectionStart
+                Dim endPos As Integer = rtfbox.GetFirstCharIndexFromLine(endLine) + rtfbox.Lines(endLine).Length
+                rtfbox.SelectionLength = endPos - rtfbox.SelectionStart
                 .Text = rtfbox.SelectedText
                 Dim imagebit = New Bitmap(.PictureBox.Width - 2, .PictureBox.Height - 2, .PixelFormat)
                 .PictureBox.ZoomMode = ViewerZoomMode.ZoomMode100
