@@ -734,15 +734,15 @@ Public Class imagectl
             Exit Sub
         End If
         Dim displayWidth = oGdPictureImaging.GetWidth(p_CurrentImage)
-        Dim dinsplayHeight = oGdPictureImaging.GetHeight(p_CurrentImage)
+        Dim displayHeight = oGdPictureImaging.GetHeight(p_CurrentImage)
         Dim pageWidth = ppb.PageWidth
         Dim pageheight = ppb.PageHeight
         ' The selection arrives in viewer page units and is scaled to image pixels. For a
         ' 2000x3000 image on a 500x750 page, both factors are 4, so (10,20,100,50) crops
         ' (40,80,400,200).
-        Dim strmWidth = displayWidth / pageWidth
-        Dim strmHeight = dinsplayHeight / pageheight
-        oGdPictureImaging.Crop(p_CurrentImage, CInt(rl * strmWidth), CInt(rt * strmHeight), CInt(rw * strmWidth), CInt(rh * strmHeight))
+        Dim widthScale = displayWidth / pageWidth
+        Dim heightScale = displayHeight / pageheight
+        oGdPictureImaging.Crop(p_CurrentImage, CInt(rl * widthScale), CInt(rt * heightScale), CInt(rw * widthScale), CInt(rh * heightScale))
     End Sub
 
     Public Sub releaseImage()
