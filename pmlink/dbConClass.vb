@@ -305,8 +305,8 @@ Public Class dbConClass
             Dim ccmd As New VistaDBCommand
             Try
                 mconn.Open()
-                Dim berror As Boolean = False
-                Dim bsongerror As Boolean = False
+                Dim bDisableFlagsAdded As Boolean = False
+                Dim bSongNumberAdded As Boolean = False
                 With ccmd
                     .Connection = mconn
                     .CommandType = CommandType.Text
@@ -343,7 +343,7 @@ Public Class dbConClass
                         .ExecuteNonQuery()
                         .CommandText = "BEGIN TRY select songnumber from ImportSongs END TRY BEGIN CATCH ALTER TABLE ImportSongs ADD songnumber nvarchar(50) DEFAULT ('') NOT NULL END CATCH"
                         .ExecuteNonQuery()
-                        bsongerror = True
+                        bSongNumberAdded = True
                     End If
 
                     Try
@@ -358,7 +358,7 @@ Public Class dbConClass
                             .ExecuteNonQuery()
                             .CommandText = "BEGIN TRY select disableprint from ImportSongs END TRY BEGIN CATCH ALTER TABLE ImportSongs ADD disableprint Bit DEFAULT ('0') NOT NULL, disableupload Bit DEFAULT ('0') NOT NULL END CATCH"
                             .ExecuteNonQuery()
-                            berror = True
+                            bDisableFlagsAdded = True
                         End If
                     Catch ex As VistaDB.Diagnostic.VistaDBSQLException
                         MessageBox.Show(ex.Message & " " & ex.ErrorId)
@@ -366,7 +366,7 @@ Public Class dbConClass
 
                     ' The procedures are rewritten only after the new columns exist, because their
                     ' bodies name those columns.
-                    If bsongerror = True Or berror = True Then
+                    If bSongNumberAdded = True Or bDisableFlagsAdded = True Then
                         .CommandText = Me.setInsertSongSP
                         .ExecuteNonQuery()
                         .CommandText = Me.setUpdateSongSP
@@ -379,7 +379,7 @@ Public Class dbConClass
                         ' when that column was added on this run and is now confirmed present in
                         ' both tables.
                         If mintcnt = 2 Then
-                            If bsongerror Then
+                            If bSongNumberAdded Then
                                 .CommandText = "CREATE FULLTEXT INDEX searchtext ON Songs (SongFile, LyricsFile, Copyrightinfo, Melody, DefaultTitle, Author, Topiclist, CCLINumber, songnumber)"
                                 .ExecuteNonQuery()
                                 .CommandText = "CREATE FULLTEXT INDEX searchtitle ON SongTitles (Title)"
