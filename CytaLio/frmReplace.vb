@@ -39,7 +39,7 @@ Public Class frmReplace
                             ' InStr returns 0 for no match, and Nothing for an Integer is 0. The
                             ' match is 1-based, so foundAt - 1 gives Select its 0-based index.
                             If foundAt = Nothing Then
-                                MessageBox.Show("String: " & txtSearchTerm.Text.ToString & " not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                MessageBox.Show("String: " & txtSearchTerm.Text & " not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return
                             Else
                                 frmEditor.pnlLyrics.rtbLyrics.Select(foundAt - 1, txtSearchTerm.Text.Length)
@@ -52,7 +52,7 @@ Public Class frmReplace
                         Case "nodeChords"
                             foundAt = InStr(1, frmEditor.pnlChords.rtbSong.Text, txtSearchTerm.Text, vbCompareMethod)
                             If foundAt = Nothing Then
-                                MessageBox.Show("String: " & txtSearchTerm.Text.ToString & " not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                MessageBox.Show("String: " & txtSearchTerm.Text & " not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return
                             Else
                                 frmEditor.pnlChords.rtbSong.Select(foundAt - 1, txtSearchTerm.Text.Length)
@@ -91,7 +91,7 @@ Public Class frmReplace
                             foundAt = foundAt + 2
                             foundAt = InStr(foundAt, frmEditor.pnlLyrics.rtbLyrics.Text, txtSearchTerm.Text, vbCompareMethod)
                             If foundAt = Nothing Then
-                                MessageBox.Show("String: '" & txtSearchTerm.Text.ToString & "' not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                MessageBox.Show("String: '" & txtSearchTerm.Text & "' not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return
                             Else
                                 frmEditor.pnlLyrics.rtbLyrics.Select(foundAt - 1, txtSearchTerm.Text.Length)
@@ -104,7 +104,7 @@ Public Class frmReplace
                             foundAt = foundAt + 2
                             foundAt = InStr(foundAt, frmEditor.pnlChords.rtbSong.Text, txtSearchTerm.Text, vbCompareMethod)
                             If foundAt = Nothing Then
-                                MessageBox.Show("String: '" & txtSearchTerm.Text.ToString & "' not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                MessageBox.Show("String: '" & txtSearchTerm.Text & "' not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return
                             Else
                                 frmEditor.pnlChords.rtbSong.Select(foundAt - 1, txtSearchTerm.Text.Length)
@@ -145,7 +145,7 @@ Public Class frmReplace
                             foundAt = foundAt + frmEditor.pnlLyrics.rtbLyrics.SelectionStart
                             foundAt = InStr(foundAt, frmEditor.pnlLyrics.rtbLyrics.Text, txtSearchTerm.Text, vbCompareMethod)
                             If foundAt = Nothing Then
-                                MessageBox.Show("String: '" & txtSearchTerm.Text.ToString & "' not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                MessageBox.Show("String: '" & txtSearchTerm.Text & "' not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return
                             Else
                                 frmEditor.pnlLyrics.rtbLyrics.Select(foundAt - 1, txtSearchTerm.Text.Length)
@@ -162,7 +162,7 @@ Public Class frmReplace
                             foundAt = foundAt + frmEditor.pnlChords.rtbSong.SelectionStart
                             foundAt = InStr(foundAt, frmEditor.pnlChords.rtbSong.Text, txtSearchTerm.Text, vbCompareMethod)
                             If foundAt = Nothing Then
-                                MessageBox.Show("String: '" & txtSearchTerm.Text.ToString & "' not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                MessageBox.Show("String: '" & txtSearchTerm.Text & "' not found", "No Matches", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Return
                             Else
                                 frmEditor.pnlChords.rtbSong.Select(foundAt - 1, txtSearchTerm.Text.Length)
