@@ -186,24 +186,24 @@ Partial Public Class FullScreenNew
                                     transposeDisplaySong(1)
                                 End If
                             Else
-                                Dim fActive2 As SelectSong = CType(fActive, SelectSong)
+                                Dim frmSelectSong As SelectSong = CType(fActive, SelectSong)
                                 'put up next song
                                 Try
-                                    fActive2.setSong()
-                                    fActive2.DisplaySong(fActive2.curSong)
+                                    frmSelectSong.setSong()
+                                    frmSelectSong.DisplaySong(frmSelectSong.curSong)
                                 Catch ex As Exception
                                 End Try
                                 ' Index 0 wraps to RowCount - 2; any other index steps down by
                                 ' one. With 13 rows, 0 becomes 11.
-                                If fActive2.cbachgKey.SelectedIndex = 0 Then
-                                    fActive2.cbachgKey.SelectedIndex = fActive2.cbachgKey.DropDownListView.RowCount - 2
+                                If frmSelectSong.cbachgKey.SelectedIndex = 0 Then
+                                    frmSelectSong.cbachgKey.SelectedIndex = frmSelectSong.cbachgKey.DropDownListView.RowCount - 2
                                 Else
-                                    fActive2.cbachgKey.SelectedIndex -= 1
+                                    frmSelectSong.cbachgKey.SelectedIndex -= 1
                                 End If
                                 ' mySong is taken from SelectSong after its key changes, so the
                                 ' DisplaySong call below shows the changed song.
-                                mySong = fActive2.curSong
-                                fActive2 = Nothing
+                                mySong = frmSelectSong.curSong
+                                frmSelectSong = Nothing
                                 Call DisplaySong()
                             End If
                         End If
@@ -216,21 +216,21 @@ Partial Public Class FullScreenNew
                                     transposeDisplaySong(-1)
                                 End If
                             Else
-                                Dim fActive2 As SelectSong = CType(fActive, SelectSong)
+                                Dim frmSelectSong As SelectSong = CType(fActive, SelectSong)
                                 'put up next song
                                 Try
-                                    fActive2.DisplaySong(fActive2.curSong)
+                                    frmSelectSong.DisplaySong(frmSelectSong.curSong)
                                 Catch ex As Exception
                                 End Try
                                 ' The last index, RowCount - 1, wraps to 1; any other index steps
                                 ' up by one. With 13 rows, 12 becomes 1.
-                                If fActive2.cbachgKey.SelectedIndex = (fActive2.cbachgKey.DropDownListView.RowCount - 1) Then
-                                    fActive2.cbachgKey.SelectedIndex = 1
+                                If frmSelectSong.cbachgKey.SelectedIndex = (frmSelectSong.cbachgKey.DropDownListView.RowCount - 1) Then
+                                    frmSelectSong.cbachgKey.SelectedIndex = 1
                                 Else
-                                    fActive2.cbachgKey.SelectedIndex += 1
+                                    frmSelectSong.cbachgKey.SelectedIndex += 1
                                 End If
-                                mySong = fActive2.curSong
-                                fActive2 = Nothing
+                                mySong = frmSelectSong.curSong
+                                frmSelectSong = Nothing
                                 Call DisplaySong()
                             End If
                         End If

@@ -409,11 +409,10 @@ Partial Public Class FullScreenNew
         ResizePics()
         msOnScreen.Visible = False
 
-        Dim imgCont2 As Object
-        For Each imgCont2 In Me.Controls
-            If TypeOf imgCont2 Is GdPicture14.GdViewer Then
+        For Each imgCont In Me.Controls
+            If TypeOf imgCont Is GdPicture14.GdViewer Then
 
-                pb = CType(imgCont2, GdPicture14.GdViewer)
+                pb = CType(imgCont, GdPicture14.GdViewer)
                 pb.ZoomMode = ViewerZoomMode.ZoomModeFitToViewer
 
 

@@ -87,13 +87,13 @@ Partial Public Class FullScreenNew
         If (DateTime.Now - dtTime).TotalMilliseconds < CurrentUser.minDelay Then Exit Sub
         dtTime = DateTime.Now
 
-        Dim obj As Object
+        Dim ctl As Object
         Try
             ' All viewers are hidden while pages are redrawn, then shown again at fit-to-viewer
             ' zoom.
-            For Each obj In Me.Controls
-                If TypeOf obj Is GdViewer Then
-                    pb = DirectCast(obj, GdViewer)
+            For Each ctl In Me.Controls
+                If TypeOf ctl Is GdViewer Then
+                    pb = DirectCast(ctl, GdViewer)
                     pb.Visible = False
                 End If
             Next
@@ -101,9 +101,9 @@ Partial Public Class FullScreenNew
             ' chords, 1 is images and 2 is both.
             If intCurDisplay > imagectl.FType.chordsdisplay Then DisplaySongImage(curImage, Keys.Down)
             If intCurDisplay <> imagectl.FType.musicdisplay Then DisplaySongChordsheet(curChordsheet, Keys.Down)
-            For Each obj In Me.Controls
-                If TypeOf obj Is GdViewer Then
-                    pb = CType(obj, GdViewer)
+            For Each ctl In Me.Controls
+                If TypeOf ctl Is GdViewer Then
+                    pb = CType(ctl, GdViewer)
                     pb.ZoomMode = ViewerZoomMode.ZoomModeFitToViewer
                     pb.Visible = True
                 End If
@@ -117,19 +117,19 @@ Partial Public Class FullScreenNew
         If (DateTime.Now - dtTime).TotalMilliseconds < CurrentUser.minDelay Then Exit Sub
         dtTime = DateTime.Now
 
-        Dim obj As Object
+        Dim ctl As Object
         Try
-            For Each obj In Me.Controls
-                If TypeOf obj Is GdViewer Then
-                    pb = CType(obj, GdViewer)
+            For Each ctl In Me.Controls
+                If TypeOf ctl Is GdViewer Then
+                    pb = CType(ctl, GdViewer)
                     pb.Visible = False
                 End If
             Next
             If intCurDisplay > imagectl.FType.chordsdisplay Then DisplaySongImage(curImage, Keys.Up)
             If intCurDisplay <> imagectl.FType.musicdisplay Then DisplaySongChordsheet(curChordsheet, Keys.Up)
-            For Each obj In Me.Controls
-                If TypeOf obj Is GdViewer Then
-                    pb = CType(obj, GdViewer)
+            For Each ctl In Me.Controls
+                If TypeOf ctl Is GdViewer Then
+                    pb = CType(ctl, GdViewer)
                     pb.ZoomMode = ViewerZoomMode.ZoomModeFitToViewer
                     pb.Visible = True
                 End If
@@ -479,7 +479,7 @@ Partial Public Class FullScreenNew
             i = 0
         End If
 
-        Dim obj As Control
+        Dim ctl As Control
         Try
             For i1 = 1 To imgToPage
 
@@ -557,9 +557,9 @@ Partial Public Class FullScreenNew
                 End If
             End If
 
-            For Each obj In Me.Controls
-                If TypeOf obj Is GdViewer Then
-                    pb = CType(obj, GdViewer)
+            For Each ctl In Me.Controls
+                If TypeOf ctl Is GdViewer Then
+                    pb = CType(ctl, GdViewer)
                     pb.ZoomMode = ViewerZoomMode.ZoomModeFitToViewer
                     pb.Visible = True
                 End If
