@@ -5,12 +5,12 @@ Partial Public Class FullScreenNew
 
     Public Sub DisplaySongImage(ByVal intImg As Integer, ByVal e As Keys)
         Dim imgCont As Control
-        Dim intTemp As Integer
+        Dim imgsPerScreen As Integer
         ' Mode 2 uses the song's ppsBoth images per screen, and every other mode uses imgToPage.
         If intCurDisplay = imagectl.FType.bothdisplay Then
-            intTemp = mySong.ppsBoth
+            imgsPerScreen = mySong.ppsBoth
         Else
-            intTemp = imgToPage
+            imgsPerScreen = imgToPage
         End If
         Dim intLocX As Integer = 0
         If pnlPL.Visible = True Then
@@ -34,23 +34,23 @@ Partial Public Class FullScreenNew
 
                 Select Case e
                     Case Keys.Down, Keys.Space
-                        ' intImg is the 1-based number of the first image on screen and intTemp is
+                        ' intImg is the 1-based number of the first image on screen and imgsPerScreen is
                         ' the number of images per screen. If the next screen would start past the
                         ' last image, nothing is redrawn. In mode 2 only the page counter
                         ' advances, capped at mySong.Pages.
-                        If intImg + intTemp > imgCount Then
+                        If intImg + imgsPerScreen > imgCount Then
                             If intCurDisplay = imagectl.FType.bothdisplay Then
                                 If curPage < mySong.Pages Then curPage += 1
                                 setPageLabel(curImage)
                             End If
                             Exit Sub
                         End If
-                        intImg += intTemp
+                        intImg += imgsPerScreen
                         curPage += 1
                     Case Keys.Up
                         ' Already on the first screen. In mode 2, the page counter still steps
                         ' back while curChordsheet is above 1.
-                        If intImg - intTemp <= 0 Then
+                        If intImg - imgsPerScreen <= 0 Then
                             If intCurDisplay = imagectl.FType.bothdisplay AndAlso curChordsheet > 1 Then
                                 curPage -= 1
                                 setPageLabel(curImage)
@@ -63,10 +63,10 @@ Partial Public Class FullScreenNew
                             ' already decremented page. Otherwise only the page counter moves, so
                             ' the chord-sheet pages of this mode can be paged through without
                             ' changing the images.
-                            If intImg - intTemp >= curPage Then intImg -= intTemp
+                            If intImg - imgsPerScreen >= curPage Then intImg -= imgsPerScreen
 
                         Else
-                            intImg -= intTemp
+                            intImg -= imgsPerScreen
                         End If
 
                     Case Else
@@ -85,10 +85,10 @@ Partial Public Class FullScreenNew
                         pImageCtl = CType(pcolImgCtls.Item(pb.Tag), imagectl)
                         pImageCtl.mypb = pb
                         pImageCtl.intExtraWidth = intLocX
-                        ' Only the first intTemp viewers in Controls order are filled, and all
+                        ' Only the first imgsPerScreen viewers in Controls order are filled, and all
                         ' others stay hidden. A slot past the last image still counts in
                         ' displayedPics, so that viewer stays hidden.
-                        If displayedPics < intTemp Then
+                        If displayedPics < imgsPerScreen Then
                             Try
                                 pImageCtl.clearImage()
                             Catch ex As Exception
@@ -156,7 +156,7 @@ Partial Public Class FullScreenNew
     Private Sub setPageLabel(ByVal thisImage As Integer)
         Dim lblCurrPage As String
         Dim totPg As String
-        Dim intImagesOne As Integer
+        Dim intPageTotal As Integer
         lblCurrPage = ""
         totPg = ""
         If intCurDisplay = imagectl.FType.bothdisplay And mySong.ppsBoth > 0 Then
@@ -165,27 +165,27 @@ Partial Public Class FullScreenNew
             ' 2 per screen gives Fix(3.5) + 1 = 4, and 8 images gives 4. In mode 2 the result is
             ' never below mySong.Pages.
             If imgCount Mod mySong.ppsBoth > 0 Then
-                intImagesOne = Fix(imgCount / mySong.ppsBoth) + 1
+                intPageTotal = Fix(imgCount / mySong.ppsBoth) + 1
             Else
-                intImagesOne = imgCount / mySong.ppsBoth
+                intPageTotal = imgCount / mySong.ppsBoth
             End If
-            If mySong.Pages > intImagesOne Then intImagesOne = mySong.Pages
+            If mySong.Pages > intPageTotal Then intPageTotal = mySong.Pages
         Else
             If imgCount Mod imgToPage > 0 Then
-                intImagesOne = Fix(imgCount / imgToPage) + 1
+                intPageTotal = Fix(imgCount / imgToPage) + 1
             Else
-                intImagesOne = imgCount / imgToPage
+                intPageTotal = imgCount / imgToPage
             End If
         End If
 
         If intCurDisplay = imagectl.FType.bothdisplay Then
-            If intImagesOne > mySong.Pages Then
-                totPg = intImagesOne.ToString
+            If intPageTotal > mySong.Pages Then
+                totPg = intPageTotal.ToString
             Else
                 totPg = mySong.Pages.ToString
             End If
         Else
-            totPg = intImagesOne.ToString
+            totPg = intPageTotal.ToString
         End If
 
         lblCurrPage = curPage.ToString
@@ -320,24 +320,24 @@ Partial Public Class FullScreenNew
 
     End Sub
     Private Sub transposeDisplaySong(ByVal sInt As Integer)
-        Dim tempint As Integer = 0
+        Dim newTransValue As Integer = 0
         ' The running total is wrapped into -6..6. For example, 5 + 3 = 8 becomes -4, and -5 - 3 =
         ' -8 becomes 4.
-        tempint = mySong.SongKey.TransValue + sInt
+        newTransValue = mySong.SongKey.TransValue + sInt
 
-        Select Case tempint
+        Select Case newTransValue
             Case Is < -6
-                tempint = tempint + 12
+                newTransValue = newTransValue + 12
             Case Is > 6
-                tempint = tempint - 12
+                newTransValue = newTransValue - 12
         End Select
 
-        mySong.SongKey.setTransposeKey(tempint)
+        mySong.SongKey.setTransposeKey(newTransValue)
 
         ' transposeText overwrites TransValue with the single step. The wrapped total is written
         ' back on the next line, so keep these two lines in this order.
         If Not mySong.DisplayCapoChords Then transposeText(CShort(sInt)) ' capo chords keep their shapes; the capo moves
-        mySong.SongKey.TransValue = tempint
+        mySong.SongKey.TransValue = newTransValue
         If mySong.DisplayCapoChords = True Then
             mySong.CapoDisplayText = rtbhidden.Rtf
             mySong.CapoKey.CurrentKey = mySong.SongKey.TransposeKey
@@ -351,19 +351,19 @@ Partial Public Class FullScreenNew
         End If
     End Sub
     Private Sub startTrans(ByVal sint As Integer)
-        Dim tempint As Integer = 0
+        Dim newTransValue As Integer = 0
 
-        tempint = curPLSong.PLTransVal + sint
+        newTransValue = curPLSong.PLTransVal + sint
 
-        Select Case tempint
+        Select Case newTransValue
             Case Is < -6
 
-                tempint = tempint + 12
+                newTransValue = newTransValue + 12
             Case Is > 6
-                tempint = tempint - 12
+                newTransValue = newTransValue - 12
         End Select
 
-        mySong.SongKey.setTransposeKey(tempint)
+        mySong.SongKey.setTransposeKey(newTransValue)
 
         If Not curPLSong.PLDisplayCapoChords Then transposeText(CShort(sint)) ' capo chords keep their shapes; the capo moves
 
@@ -371,7 +371,7 @@ Partial Public Class FullScreenNew
         ' PLTransVal. Transposing inside a playlist therefore leaves the song's own setting at
         ' zero.
         mySong.SongKey.TransValue = 0
-        curPLSong.PLTransVal = tempint
+        curPLSong.PLTransVal = newTransValue
         ' The playlist entry is found with IndexOf. curPLSong must be in curPlaylist.SongList,
         ' because an index of -1 makes this assignment throw.
         GlobalVar.curPlaylist.SongList(GlobalVar.curPlaylist.SongList.IndexOf(curPLSong)).PLTransVal = curPLSong.PLTransVal
