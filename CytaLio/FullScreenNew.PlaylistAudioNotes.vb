@@ -270,9 +270,9 @@ Partial Public Class FullScreenNew
 
                 ' A fresh entry is built from the upper song field by field, including its capo
                 ' key and its playlist notes.
-                Dim strPLSong As New PLSong
+                Dim topPLSongCopy As New PLSong
 
-                With strPLSong
+                With topPLSongCopy
                     ' Eurokey is taken from the song's language, not from the old entry.
                     .Eurokey = topPLSong.Details.sLanguage
                     .Details = topPLSong.Details
@@ -302,10 +302,10 @@ Partial Public Class FullScreenNew
                 curPlaylist.SongList(indx - 1) = curPLSong
                 lbPlaylist.Items(indx - 1) = curPLSong.Title
 
-                curPlaylist.SongList(indx) = strPLSong
+                curPlaylist.SongList(indx) = topPLSongCopy
 
                 mbPLfirst = False
-                lbPlaylist.Items(indx) = strPLSong.Title
+                lbPlaylist.Items(indx) = topPLSongCopy.Title
                 mbPLfirst = True
                 lbPlaylist.SetSelected(indx - 1, True)
                 curPlaylist.PLIndex = indx - 1
@@ -575,7 +575,7 @@ Partial Public Class FullScreenNew
     ''' message. An error shows a message and gives False.
     ''' </summary>
     Private Function SavedAudio(ByVal strPath As String) As Boolean
-        Dim intResult As Boolean = False
+        Dim saved As Boolean = False
         Using con As New VistaDBConnection(dbConnections.curConString)
             con.Open()
 
@@ -594,16 +594,16 @@ Partial Public Class FullScreenNew
                 End With
 
                 If cmd.ExecuteNonQuery() = 1 Then
-                    intResult = True
+                    saved = True
                 End If
             Catch ex As Exception
-                intResult = False
+                saved = False
                 MsgBox(ex.Message)
 
             End Try
             con.Close()
         End Using
-        Return intResult
+        Return saved
     End Function
 
 #End Region
