@@ -116,7 +116,7 @@ Partial Public Class FullScreenNew
                                     pImageCtl.songPageNo = .Item(intImg + displayedPics - 1).PageNoAnnot
                                     pImageCtl.ImagePath = .Item(intImg + displayedPics - 1).thisImagePath
                                     pImageCtl.ImgIndex = intImg + displayedPics - 1
-                                    pImageCtl.dispType = 1
+                                    pImageCtl.dispType = imagectl.FType.musicdisplay
                                     pImageCtl.AnnotLoaded = False
                                     pImageCtl.AnnotPath = .Item(intImg + displayedPics - 1).pageAnnotPath
                                     ' Viewers are placed side by side only when several images

@@ -762,7 +762,7 @@ Partial Public Class FullScreenNew
                                 pImageCtl.setWidthbyChords()
                                 tpb.DrawOnPicture(intImg + j, CurrentUser.userRTFColour.Textcol, CurrentUser.userRTFColour.ChordCol)
 
-                                pImageCtl.dispType = 0
+                                pImageCtl.dispType = imagectl.FType.chordsdisplay
                                 pImageCtl.songPageNo = intImg + j
                                 ' Annotation state belongs to the page shown, so it is reset
                                 ' whenever the page changes.
@@ -802,7 +802,7 @@ Partial Public Class FullScreenNew
                                 pImageCtl.setWidthbyChords()
                                 tpb.DrawOnPicture(intImg, CurrentUser.userRTFColour.Textcol, CurrentUser.userRTFColour.ChordCol)
                                 pb.Left = Me.Width - pb.Width - w
-                                pImageCtl.dispType = 0
+                                pImageCtl.dispType = imagectl.FType.chordsdisplay
                                 pImageCtl.songPageNo = intImg
                                 pImageCtl.AnnotLoaded = False
                                 pImageCtl.AnnotPath = ""
