@@ -241,7 +241,7 @@ Partial Public Class FullScreenNew
     Public Sub setupPL()
         mbEditMode = False
         mbAddPL = True
-        lblClock.Text = FormatDateTime(Now, DateFormat.LongTime).ToString
+        lblClock.Text = FormatDateTime(Now, DateFormat.LongTime)
 
         ' Setting either button raises CheckedChanged, which loads lbTitles through setListSource.
         If SelectSong.RadioButton1.Checked Then

@@ -311,8 +311,8 @@ Partial Public Class FullScreenNew
             With rtbtrans
                 ' Each ChordLines entry is a line number, converted with CInt. Only those lines
                 ' are replaced with transposed text, and all other lines keep their formatting.
-                .SelectionStart = .GetFirstCharIndexFromLine(CInt(mySong.ChordLines(i).ToString))
-                .SelectionLength = .Lines(CInt(mySong.ChordLines(i).ToString)).Length
+                .SelectionStart = .GetFirstCharIndexFromLine(CInt(mySong.ChordLines(i)))
+                .SelectionLength = .Lines(CInt(mySong.ChordLines(i))).Length
                 .SelectedText = GlobalVar.TransposedChordLine(.SelectedText, mySong.SongKey, mySong.sLanguage)
             End With
         Next

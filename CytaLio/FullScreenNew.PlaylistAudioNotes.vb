@@ -379,7 +379,7 @@ Partial Public Class FullScreenNew
 
         ' The clock is updated only while the playlist panel is showing.
         If pnlPL.Visible = True Then
-            lblClock.Text = FormatDateTime(Now, DateFormat.LongTime).ToString
+            lblClock.Text = FormatDateTime(Now, DateFormat.LongTime)
         End If
     End Sub
 
@@ -634,7 +634,7 @@ Partial Public Class FullScreenNew
                     .Parameters.Add("@SongID", VistaDB.VistaDBType.Int)
                     .Parameters.Add("@Notes", VistaDB.VistaDBType.NVarChar)
                     .Parameters("@SongID").Value = mySong.SongID
-                    .Parameters("@Notes").Value = rtbNotes.Text.ToString()
+                    .Parameters("@Notes").Value = rtbNotes.Text
 
                 End With
 
@@ -652,8 +652,8 @@ Partial Public Class FullScreenNew
         If saved Then
             ' The cached song and mySong are both updated, so the next display of this song shows
             ' the saved notes.
-            CType(curSongs.Item(mySong.SongID.ToString()), Song).Notes = rtbNotes.Text.ToString()
-            mySong.Notes = rtbNotes.Text.ToString
+            CType(curSongs.Item(mySong.SongID.ToString()), Song).Notes = rtbNotes.Text
+            mySong.Notes = rtbNotes.Text
             EditNotes(False)
         End If
     End Sub
